@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents kmPastePlainText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReadOnly As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReadWrite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileCount As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSort As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSortLastWriteTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSortName As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents timClock As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFormatPreset As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFormatPresetTitle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFormatPresetHeading As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFormatPresetPara As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFormatPresetHighlight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPresetColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPresetGreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPresetOrange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPresetRed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPresetBlue As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFormatPresetMonospaced As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFilePrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFormatNumList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSpellCheck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUserDictionary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuResetSplitter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSearchInFiles As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowAllFiles As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents mnuFind As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFindNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents mnuPresetBlack As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSecure As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEncrypt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDecrypt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEditRedo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIncreaseFont As ToolStripMenuItem
+    Friend WithEvents mnuDecreaseFont As ToolStripMenuItem
+End Class

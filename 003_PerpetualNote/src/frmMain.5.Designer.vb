@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tlbFontPreset As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tlbFormatPainter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbList As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbDraw As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbImage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbAlign As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tlbAlignLeft As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlbAlignCenter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlbAlignRight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlbHighlight As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbFind As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbSpelling As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbClearBackColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbTable As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbCalculator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbExplorer As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuDonate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuClearBackColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlbNumList As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuRecentFolder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecentFolder0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecentFolder1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecentFolder2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pixSave As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents bgWB As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tlbFont As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbFontColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuCopyPasteRtfCode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyRTFCodeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteRTFCodeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBuildIndex As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewShowSelectedFontName As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuInsert As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuInsertImage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUncheckedBox As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFormatTable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFavSymbol As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuNoteOps As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileBackup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuArchiveNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRenameNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+End Class

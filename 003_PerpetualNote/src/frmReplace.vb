@@ -1,0 +1,37 @@
+Public Class frmReplace
+
+    Private Sub btnReplace_Click(sender As Object, e As EventArgs) Handles btnReplace.Click
+        Try
+            Dim strFind As String = txtFind.Text
+            Dim strReplace As String = txtReplace.Text
+            ' An empty find string is rejected here because String.Replace throws on an empty
+            ' search value.
+            If Len(strFind) < 1 Then MessageBox.Show("Find word must be 1 character or more.", "Too short", MessageBoxButtons.OK, MessageBoxIcon.Warning) : Exit Sub
+            If chkSelectionOnly.Checked Then
+                ' The replacement runs on the RTF source string rather than the visible text.
+                ' Matching is ordinal and case-sensitive.
+                frmMain.rtb.SelectedRtf = frmMain.rtb.SelectedRtf.Replace(strFind, strReplace)
+            Else
+                frmMain.rtb.Rtf = frmMain.rtb.Rtf.Replace(strFind, strReplace)
+            End If
+            ' The dialog closes after a replace or an error, so each replace needs a fresh open.
+            Me.Close()
+        Catch exc As Exception
+            MessageBox.Show(exc.Message, "Find & Replace error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Close()
+        End Try
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Both boxes are cleared on every load, so earlier entries are not carried over.
+    ''' </summary>
+    Private Sub frmReplace_Load(sender As Object, e As EventArgs) Handles Me.Load
+        txtFind.Text = ""
+        txtReplace.Text = ""
+        txtFind.Focus()
+    End Sub
+End Class
