@@ -41,6 +41,10 @@ Public Class frmDoodl
     ''' entries.
     ''' </summary>
     Dim ReadOnly UndoStack As New Stack(Of Bitmap)()
+    ''' <summary>
+    ''' True only while MouseUp captures the click that places the text.
+    ''' </summary>
+    Dim bPlaceText As Boolean = False
     Dim bitmapObject As Bitmap
 
     '****************************************************************************************************
@@ -285,23 +289,30 @@ Public Class frmDoodl
                 ' bitmap therefore has the stroke baked in. mousePath must be reset only after
                 ' this capture, or the stroke would be lost.
                 pix.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+                ' The stack gets the picture as it was before this stroke (Nothing for the blank
+                ' canvas), which Undo brings back.
+                UndoStack.Push(DirectCast(pix.Image, Bitmap))
                 pix.Image = bmp
-
-                ' The stack gets a clone, so it holds a separate bitmap from the one now shown in
-                ' pix.
-                UndoStack.Push(DirectCast(bmp.Clone(), Bitmap))
                 mousePath.Reset()
             Else
                 ' The end point must be set before DrawToBitmap. The capture runs Paint, which
                 ' draws the shape or text from these coordinates.
                 xUp = e.X
                 yUp = e.Y
+                bPlaceText = bDrawText
 
                 Dim bmp As New Bitmap(pix.Width, pix.Height)
                 pix.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+                UndoStack.Push(DirectCast(pix.Image, Bitmap))
                 pix.Image = bmp
 
-                UndoStack.Push(DirectCast(bmp.Clone(), Bitmap))
+                If bPlaceText Then
+                    ' Text mode is one-shot: once the text is placed it switches back to Doodle.
+                    bPlaceText = False
+                    bDrawText = False
+                    bDrawDoodle = True
+                    ToolStripStatusLabel1.Text = DoodleMessage
+                End If
             End If
 
         Catch ex As Exception
@@ -326,15 +337,11 @@ Public Class frmDoodl
                 e.Graphics.DrawRectangle(CurrentPen, xDown, yDown, xUp - xDown, yUp - yDown)
             ElseIf bDrawEllipse Then
                 e.Graphics.DrawEllipse(CurrentPen, xDown, yDown, xUp - xDown, yUp - yDown)
-            ElseIf bDrawText Then
+            ElseIf bDrawText And bPlaceText Then
                 Dim drawFont As New Font("Courier New", 12)
                 Dim drawBrush As New SolidBrush(myUserColor)
-                ' Text is placed at the mouse-up point. Text mode is one-shot: after the first
-                ' draw it switches back to Doodle.
+                ' Text is placed at the mouse-up point, in the capture MouseUp takes of the click.
                 e.Graphics.DrawString(TextToAdd, drawFont, drawBrush, xUp, yUp)
-                bDrawText = False
-                bDrawDoodle = True
-                ToolStripStatusLabel1.Text = DoodleMessage
             End If
 
         Catch ex As Exception
@@ -485,8 +492,8 @@ Public Class frmDoodl
     '****************************************************************************************************
     Private Sub ToolStripUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripUndo.Click
 
-        ' The guard keeps Pop from throwing on an empty stack. Each snapshot is shown once and is
-        ' not pushed back.
+        ' The guard keeps Pop from throwing on an empty stack. Each snapshot is the picture before
+        ' a stroke or shape; it is shown once and is not pushed back.
         If UndoStack.Count > 0 Then
             bitmapObject = UndoStack.Pop()
             pix.Image = bitmapObject

@@ -1,0 +1,82 @@
+Imports System.Reflection
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Reaches the Private members of the forms and answers the modal dialogs they open.
+''' </summary>
+Public Module Helpers
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    Public Function Invoke(target As Object, name As String, ParamArray args() As Object) As Object
+        Dim t As Type = If(TypeOf target Is Type, DirectCast(target, Type), target.GetType())
+        Dim m = t.GetMethods(Flags).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
+        Try
+            Return m.Invoke(If(TypeOf target Is Type, Nothing, target), args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Public Function GetField(target As Object, name As String) As Object
+        Return target.GetType().GetField(name, Flags).GetValue(target)
+    End Function
+
+    Public Sub SetField(target As Object, name As String, value As Object)
+        target.GetType().GetField(name, Flags).SetValue(target, value)
+    End Sub
+
+    Public Function Mouse(x As Integer, y As Integer) As MouseEventArgs
+        Return New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+    End Function
+
+    ''' <summary>
+    ''' Runs action while a timer answers each modal dialog it opens, in turn: the answer is typed
+    ''' into the dialog's text box (if any) and the dialog is closed with OK. Returns the text of
+    ''' every dialog seen (title and labels).
+    ''' </summary>
+    Public Function AnswerDialogs(action As Action, ParamArray answers() As String) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim nextAnswer As Integer = 0
+        Dim timer As New Timer With {.Interval = 150}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If Not f.Modal OrElse f.Tag Is "answered" Then Continue For
+                    f.Tag = "answered"
+                    seen.Add(f.Text & "|" & DialogText(f))
+                    Dim box = AllControls(f).OfType(Of TextBox).FirstOrDefault()
+                    If box IsNot Nothing AndAlso nextAnswer < answers.Length Then box.Text = answers(nextAnswer)
+                    nextAnswer += 1
+                    Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.Text.Replace("&", "") = "OK")
+                    If ok IsNot Nothing Then ok.PerformClick() Else f.DialogResult = DialogResult.OK
+                Next
+            End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+        End Try
+        Return seen
+    End Function
+
+    Private Function DialogText(f As Form) As String
+        Dim parts = AllControls(f).OfType(Of Label).Select(Function(l) l.Text).ToList()
+        For Each fi In f.GetType().GetFields(Flags).Where(Function(x) x.FieldType Is GetType(String))
+            parts.Add(CStr(fi.GetValue(f)))
+        Next
+        Return String.Join("|", parts)
+    End Function
+
+    Private Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    Public Function TempFolder() As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "pntest_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(path)
+        Return path
+    End Function
+End Module
