@@ -46,10 +46,11 @@ Public Module Helpers
                     If Not f.Modal OrElse f.Tag Is "answered" Then Continue For
                     f.Tag = "answered"
                     seen.Add(f.Text & "|" & DialogText(f))
-                    Dim box = AllControls(f).OfType(Of TextBox).FirstOrDefault()
+                    Dim box As Control = AllControls(f).OfType(Of TextBox).FirstOrDefault()
+                    If box Is Nothing Then box = AllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
                     If box IsNot Nothing AndAlso nextAnswer < answers.Length Then box.Text = answers(nextAnswer)
                     nextAnswer += 1
-                    Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.Text.Replace("&", "") = "OK")
+                    Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse {"OK", "Open", "Save"}.Contains(b.Text.Replace("&", "")))
                     If ok IsNot Nothing Then ok.PerformClick() Else f.DialogResult = DialogResult.OK
                 Next
             End Sub
