@@ -1,3 +1,4 @@
+Imports System.Data
 Imports System.Reflection
 Imports Xunit
 
@@ -73,6 +74,27 @@ Public Module Helpers
 
     Private Function AllControls(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    ''' <summary>
+    ''' Writes an index database as the notes app keeps it: table NoteText(TITLE, NOTE).
+    ''' </summary>
+    Public Function MakeIndex(ParamArray notes() As String) As String
+        Dim db = IO.Path.Combine(TempFolder(), "pidx.db")
+        Using c As New SQLite.SQLiteConnection($"Data Source={db};Version=3;")
+            c.Open()
+            Using cmd As New SQLite.SQLiteCommand("CREATE TABLE NoteText(TITLE TEXT, NOTE TEXT)", c)
+                cmd.ExecuteNonQuery()
+            End Using
+            For i = 0 To notes.Length - 1 Step 2
+                Using cmd As New SQLite.SQLiteCommand("INSERT INTO NoteText VALUES(@t, @n)", c)
+                    cmd.Parameters.AddWithValue("@t", notes(i))
+                    cmd.Parameters.AddWithValue("@n", notes(i + 1))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Return db
     End Function
 
     Public Function TempFolder() As String

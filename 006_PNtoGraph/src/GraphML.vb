@@ -4,6 +4,9 @@ Imports System.Text.RegularExpressions
 Imports System.Xml.Linq
 
 Module GraphML
+    ' Every element of the file is in the GraphML namespace of its root.
+    Private ReadOnly gml As XNamespace = "http://graphml.graphdrawing.org/xmlns"
+
     Public Sub ExportGraphML(dbPath As String, outputFile As String)
         ' Case-insensitive, so titles or tags differing only in case become one node and keep the
         ' spelling seen first.
@@ -94,16 +97,16 @@ Module GraphML
                 Dim nType As String = If(nodeTypes.ContainsKey(nd), nodeTypes(nd), "note")
                 ' Different names can sanitize to one id, for example "a/b" and "a_b" both give
                 ' "a_b".
-                Dim xNode = New XElement("node",
+                Dim xNode = New XElement(gml + "node",
                 New XAttribute("id", SanitizeId(nd)),
-                New XElement("data", New XAttribute("key", "type"), nType)
+                New XElement(gml + "data", New XAttribute("key", "type"), nType)
             )
                 nodeElements.Add(xNode)
             Next
 
             Dim edgeElements As New List(Of XElement)
             For Each e In allEdges
-                Dim xEdge = New XElement("edge",
+                Dim xEdge = New XElement(gml + "edge",
                 New XAttribute("source", SanitizeId(e.Item1)),
                 New XAttribute("target", SanitizeId(e.Item2))
             )
@@ -111,7 +114,7 @@ Module GraphML
             Next
 
             ' Undirected, so the source-to-target order written below is not shown as a direction.
-            Dim graphElement = New XElement("graph",
+            Dim graphElement = New XElement(gml + "graph",
             New XAttribute("id", "G"),
             New XAttribute("edgedefault", "undirected")
         )
@@ -123,7 +126,7 @@ Module GraphML
             New XDeclaration("1.0", "UTF-8", "yes"),
             New XElement(
                 XName.Get("graphml", "http://graphml.graphdrawing.org/xmlns"),
-                New XElement("key",
+                New XElement(gml + "key",
                     New XAttribute("id", "type"),
                     New XAttribute("for", "node"),
                     New XAttribute("attr.name", "type"),
