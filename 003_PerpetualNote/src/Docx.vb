@@ -173,7 +173,11 @@ Module Docx
     End Function
 
     Public Function WordAvailable() As Boolean
-        If IsNothing(Type.GetTypeFromProgID("Word.Application")) Then Return False
+        Try
+            If IsNothing(Type.GetTypeFromProgID("Word.Application")) Then Return False
+        Catch ex As NotImplementedException
+            Return False ' No ProgID look-up (Mono): no Word to be had.
+        End Try
         Return True
     End Function
 

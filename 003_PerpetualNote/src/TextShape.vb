@@ -22,8 +22,9 @@ Public Class TextShape
                 ' Draw text centered
                 g.DrawString(Text, f, brush, -size.Width / 2, -size.Height / 2)
 
-                ' Reset transform
-                g.ResetTransform()
+                ' Undo only this shape's translate and rotate, keeping the caller's pan and zoom.
+                g.RotateTransform(-Angle)
+                g.TranslateTransform(-center.X, -center.Y)
             End Using
         End Using
 

@@ -67,7 +67,7 @@ Partial Public Class frmMain
                 sb.Append(TWIP & cellWidth * i)
             Next
 
-            sb.Append("\pard\intbl\ltrpar\sl252\slmult1\lang3082\f0\fs22\cell\cell\cell\row")
+            sb.Append("\pard\intbl\ltrpar\sl252\slmult1\lang3082\f0\fs22" & String.Concat(Enumerable.Repeat("\cell", col)) & "\row")
             sb.Append("\pard\ltrpar\lang1033\f1\fs17\par")
             sb.Append("}")
 
@@ -180,7 +180,7 @@ Partial Public Class frmMain
             Dim mArray() As String = WordsToSearch.Split(";")
             For Each pcs In mArray
                 gWordToFind = pcs
-                gLastFindPos = 0
+                gLastFindPos = -Len(gWordToFind)
                 While gLastFindPos <> -1
                     ' Each search starts one word length past the last hit, so highlights do not
                     ' overlap. Find returns -1 when nothing further is found, which ends the loop.
@@ -206,7 +206,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub timAlarm_Tick(sender As Object, e As EventArgs)
+    Private Sub timAlarm_Tick(sender As Object, e As EventArgs) Handles timAlarm.Tick
         Try
             Dim AlarmFile As String = Path.Combine(FolderPathForNotes, "PNalarm.txt")
 
@@ -508,7 +508,7 @@ Partial Public Class frmMain
         Return sb.ToString()
     End Function
 
-    Private Sub frmMain_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frmMain_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then gbSearchCancel = True : Exit Sub
         If e.KeyCode = Keys.F2 AndAlso e.Modifiers = Keys.Control Then txtSearch.Focus() : Exit Sub
         If e.KeyCode = Keys.F1 AndAlso e.Modifiers = Keys.Control Then
@@ -518,7 +518,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub frmMain_Load(sender As Object, e As EventArgs)
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' All later settings come from this file. End stops the process at once, without raising
         ' the form's closing events.
         If Not File.Exists(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile) Then
@@ -637,7 +637,7 @@ Partial Public Class frmMain
         frmAbout.ShowDialog()
     End Sub
 
-    Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' Unsaved edits are written out before the untitled note is saved and the log is closed.
         If gAutoSaveEndabled And Not IsNothing(CurrentlySelectedFile) And gContentChanged = True Then SaveCurrentFile(CurrentlySelectedFile)
         SaveUntitled()

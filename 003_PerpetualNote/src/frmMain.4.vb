@@ -39,6 +39,7 @@ Partial Public Class frmMain
             Else
                 MessageBox.Show("You must specify a filename to save.", "Save Error RTF", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 timSave.Enabled = True
+                timClock.Enabled = True
                 Exit Sub
             End If
         ElseIf DetectFileType() = 2 Then
@@ -59,6 +60,7 @@ Partial Public Class frmMain
             Else
                 MessageBox.Show("You must specify a filename to save.", "Save Error PTF", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 timSave.Enabled = True
+                timClock.Enabled = True
                 Exit Sub
             End If
         End If
@@ -437,7 +439,7 @@ Partial Public Class frmMain
                 ' Ascending order puts the smallest edit distance first, so the closest words head
                 ' the menu; at most five are offered.
                 lstKeyValue.Sort(Function(kv1, kv2) kv1.Value.CompareTo(kv2.Value))
-                Dim dictUpperBound As Integer = lstKeyValue.Count - 1
+                Dim dictUpperBound As Integer = lstKeyValue.Count
                 If dictUpperBound = 0 Then
                     Dim cmiDictX As New ToolStripMenuItem With {
                     .Name = "DynamicContextMenuItemX",
@@ -678,7 +680,7 @@ Partial Public Class frmMain
                 rtb.WordWrap = True
                 rtb.ScrollBars = RichTextBoxScrollBars.ForcedVertical
             ElseIf Not rtb.Visible And box.Visible Then
-                box.WordWrap = False
+                box.WordWrap = True
             End If
             mnuWordWrap.Checked = True
         End If

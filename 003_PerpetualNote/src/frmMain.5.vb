@@ -1,7 +1,7 @@
 Imports System.Data.SQLite
 Imports System.Configuration
 Imports System.IO
-Imports RtfPipe
+Imports RtfPipe, Font = System.Drawing.Font
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -206,7 +206,7 @@ Partial Public Class frmMain
         ShowAllFiles()
     End Sub
 
-    Private Sub frmMain_ResizeEnd(sender As Object, e As EventArgs)
+    Private Sub frmMain_ResizeEnd(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
         txtSearch.Width = lvFiles.Width
     End Sub
 

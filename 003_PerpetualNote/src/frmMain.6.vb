@@ -226,7 +226,7 @@ Partial Public Class frmMain
         ' to check if autosave should happen
         gContentChanged = True
     End Sub
-    Private Sub frmMain_Shown(sender As Object, e As EventArgs)
+    Private Sub frmMain_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' Lets pending messages run, so the main window is drawn before the modal prompt appears.
         Application.DoEvents()
         ' The index is built here only when a new notes folder was chosen and fast search is on.
@@ -517,7 +517,7 @@ Partial Public Class frmMain
                 rtfText = "<html lang=""en"">" & vbCrLf &
                           "<head><meta charset=""utf-8""><title>" & Path.GetFileName(CurrentlySelectedFile) & "</title></head>" & vbCrLf &
                           "<body>"
-                rtfText = rtfText & RtfPipe.Rtf.ToHtml(rtfDoc, Nothing)
+                rtfText = rtfText & RtfPipe.Rtf.ToHtml(rtfDoc)
                 rtfText = rtfText & vbCrLf & "</body></html>"
                 rtfText = Docx.ConvertMarkdownHeadings(rtfText)
                 File.WriteAllText(sff.FileName, rtfText)

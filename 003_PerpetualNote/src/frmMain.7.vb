@@ -73,7 +73,7 @@ Partial Public Class frmMain
 #End Region
 
 
-    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         AdjustAllAny()
     End Sub
 

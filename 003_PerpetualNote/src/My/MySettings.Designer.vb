@@ -40,3 +40,15 @@ Namespace My
         End Property
     End Class
 End Namespace
+
+Namespace My
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>
+    Friend Module MySettingsProperty
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
+        Friend ReadOnly Property Settings() As Global.PerpetualNote.My.MySettings
+            Get
+                Return Global.PerpetualNote.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
