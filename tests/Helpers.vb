@@ -34,7 +34,7 @@ Public Module Helpers
 
     ''' <summary>
     ''' Runs action while a timer answers each modal dialog it opens, in turn: the answer is typed
-    ''' into the dialog's text box (if any) and the dialog is closed with OK. Returns the text of
+    ''' into the dialog's text box (if any) and the dialog is closed with OK or Yes ("{Cancel}": with Cancel). Returns the text of
     ''' every dialog seen (title and labels).
     ''' </summary>
     Public Function AnswerDialogs(action As Action, ParamArray answers() As String) As List(Of String)
@@ -49,10 +49,16 @@ Public Module Helpers
                     seen.Add(f.Text & "|" & DialogText(f))
                     Dim box As Control = AllControls(f).OfType(Of TextBox).FirstOrDefault()
                     If box Is Nothing Then box = AllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
-                    If box IsNot Nothing AndAlso nextAnswer < answers.Length Then box.Text = answers(nextAnswer)
+                    Dim answer As String = If(nextAnswer < answers.Length, answers(nextAnswer), Nothing)
                     nextAnswer += 1
-                    Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse {"OK", "Open", "Save"}.Contains(b.Text.Replace("&", "")))
-                    If ok IsNot Nothing Then ok.PerformClick() Else f.DialogResult = DialogResult.OK
+                    Dim wanted = If(answer = "{Cancel}", {"Cancel"}, {"OK", "Open", "Save", "Yes"})
+                    If box IsNot Nothing AndAlso answer IsNot Nothing AndAlso answer <> "{Cancel}" Then box.Text = answer
+                    Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) wanted.Contains(b.Text.Replace("&", "")))
+                    ' The dialog may belong to another thread (a worker's message box): answer it on its own.
+                    Dim dialog = f
+                    f.BeginInvoke(Sub()
+                                      If ok IsNot Nothing Then ok.PerformClick() Else dialog.DialogResult = DialogResult.OK
+                                  End Sub)
                 Next
             End Sub
         timer.Start()

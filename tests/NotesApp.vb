@@ -1,0 +1,68 @@
+Imports System.Configuration
+Imports PerpetualNote
+
+''' <summary>
+''' Starts the notes app's main window as the program does (My.Forms' default instance) on a notes
+''' folder the test makes, with the settings written the way its first run writes them.
+''' </summary>
+Public Module NotesApp
+    ''' <summary>
+    ''' The configured notes folder, emptied and filled with the given notes. Mono's ConfigurationManager
+    ''' reads appSettings once per run, so every test uses this one folder.
+    ''' </summary>
+    Public Function NotesFolder(ParamArray notes() As String) As String
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "pn_notes_under_test")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        For i = 0 To notes.Length - 1 Step 2
+            IO.File.WriteAllText(IO.Path.Combine(folder, notes(i)), notes(i + 1))
+        Next
+        Return folder
+    End Function
+
+    Public Function RtfNote(ParamArray lines() As String) As String
+        Return "{\rtf1\ansi{\fonttbl{\f0 DejaVu Sans;}}\f0 " & String.Join("\par ", lines) & "\par}"
+    End Function
+
+    Private configured As Boolean
+
+    Private Sub SetSetting(key As String, value As String)
+        Dim config = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
+        config.AppSettings.Settings(key).Value = value
+        config.Save(ConfigurationSaveMode.Modified)
+        ConfigurationManager.RefreshSection("appSettings")
+    End Sub
+
+    Public Function StartNotes(folder As String, Optional fastSearch As Integer = 1) As frmMain
+        For Each open In Application.OpenForms.OfType(Of frmMain).ToList()
+            CloseNotes(open)
+        Next
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        If Not configured Then SetSetting("FolderPathForNotes", folder) : configured = True
+        Dim f = PerpetualNote.My.MyProject.Forms.frmMain
+        f.Show()
+        Application.DoEvents()
+        f.gFastSearchEnabled = fastSearch
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Quits the window as the user does; Mono closes it from the message queue.
+    ''' </summary>
+    Public Sub CloseNotes(f As frmMain)
+        f.Close()
+        For i = 1 To 100
+            If f.IsDisposed Then Exit For
+            Application.DoEvents()
+        Next
+    End Sub
+
+    Public Sub OpenNote(f As frmMain, name As String)
+        f.lvFiles.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name).Selected = True
+        Application.DoEvents()
+    End Sub
+
+    Public Function Listed(f As frmMain) As List(Of String)
+        Return f.lvFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ":" & i.ImageIndex).OrderBy(Function(s) s).ToList()
+    End Function
+End Module
