@@ -10,8 +10,10 @@ Public Module NotesApp
     ''' The configured notes folder, emptied and filled with the given notes. Mono's ConfigurationManager
     ''' reads appSettings once per run, so every test uses this one folder.
     ''' </summary>
+    Public ReadOnly NotesFolderPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "pn_notes_under_test")
+
     Public Function NotesFolder(ParamArray notes() As String) As String
-        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "pn_notes_under_test")
+        Dim folder = NotesFolderPath
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         IO.Directory.CreateDirectory(folder)
         For i = 0 To notes.Length - 1 Step 2

@@ -240,7 +240,7 @@ Partial Public Class frmMain
     Private Const BulletPrefix As String = "• "
 
     ''' <summary>
-    ''' Adds the bullet to each line, or removes it when every line that has text already has it.
+    ''' Adds the bullet to each line that lacks it, or removes it when every line that has text has it.
     ''' </summary>
     Private Function ToggleBullet(text As String, lineBreak As String) As String
         Dim lines As String() = text.Split({lineBreak}, StringSplitOptions.None)
@@ -249,7 +249,7 @@ Partial Public Class frmMain
         For i = 0 To lines.Length - 1
             If remove AndAlso lines(i).StartsWith(BulletPrefix) Then
                 lines(i) = lines(i).Substring(BulletPrefix.Length)
-            ElseIf Not remove AndAlso (lines(i) <> "" OrElse lines.Length = 1) Then
+            ElseIf Not remove AndAlso Not lines(i).StartsWith(BulletPrefix) AndAlso (lines(i) <> "" OrElse lines.Length = 1) Then
                 lines(i) = BulletPrefix & lines(i)
             End If
         Next
