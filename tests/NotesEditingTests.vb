@@ -78,7 +78,7 @@ Public Class NotesEditingTests
         f.mnuNewPTN.PerformClick()
         f.mnuUncheckedBox.PerformClick()
         f.mnuFavSymbol.PerformClick()
-        Assert.Equal("☐ ★", f.box.Text)
+        Assert.Equal("☐ " & Configuration.ConfigurationManager.AppSettings("FavSymbol"), f.box.Text)
         f.box.Clear()
         Assert.Equal(3, Invoke(f, "FindOccurrenceCount", "a cellx b cellx c cellx", "cellx"))
         CloseNotes(f)

@@ -1,0 +1,133 @@
+Imports System.Configuration
+Imports System.Drawing.Drawing2D
+Imports Xunit
+Imports PerpetualNote
+
+Public Class NotesWindowsTests
+    <Fact>
+    Public Sub DrawingEditorSavesAndReopensShapes()
+        Dim d = PerpetualNote.My.MyProject.Forms.frmDoodl
+        d.Show()
+        Application.DoEvents()
+        For Each c In {New With {.Tool = d.DrawLine, .X = 10}, New With {.Tool = d.DrawRectangle, .X = 100}, New With {.Tool = d.DrawEllipse, .X = 200}, New With {.Tool = d.DrawDoodle, .X = 300}}
+            c.Tool.PerformClick()
+            Invoke(d, "pix_MouseDown", d.pix, Mouse(c.X, 20))
+            Invoke(d, "pix_MouseMove", d.pix, Mouse(c.X + 30, 40))
+            Invoke(d, "pix_MouseMove", d.pix, Mouse(c.X + 60, 60))
+            Invoke(d, "pix_MouseUp", d.pix, Mouse(c.X + 60, 60))
+        Next
+        AnswerDialogs(Sub() d.ToolStripAddText.PerformClick(), "Hello")
+        Invoke(d, "pix_MouseDown", d.pix, Mouse(50, 200))
+        Dim shapes = DirectCast(GetField(d, "Shapes"), IList)
+        Assert.Equal({"LineShape", "RectangleShape", "EllipseShape", "FreehandOpenShape", "TextShape"}, shapes.Cast(Of Object).Select(Function(s) s.GetType().Name))
+        Dim file = IO.Path.Combine(TempFolder(), "drawing.doodl")
+        SetField(d, "currentFilePath", file)
+        Invoke(d, "FileSave")
+        d.ToolStripNewClear.PerformClick()
+        Assert.Empty(shapes)
+        Invoke(d, "FileOpen", file)
+        shapes = DirectCast(GetField(d, "Shapes"), IList)
+        Assert.Equal(5, shapes.Count)
+        Dim again = IO.Path.Combine(TempFolder(), "again.doodl")
+        SetField(d, "currentFilePath", again)
+        Invoke(d, "FileSave")
+        Assert.Equal(IO.File.ReadAllText(file), IO.File.ReadAllText(again))
+        d.ToolStripUndo.PerformClick()
+        d.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TextShapeLeavesPanAndZoomInPlace()
+        Using bmp As New Bitmap(100, 100), g = Graphics.FromImage(bmp)
+            g.TranslateTransform(10, 20)
+            g.ScaleTransform(2, 2)
+            Dim before = g.Transform.Elements
+            Dim text As New TextShape With {.Text = "A", .Location = New PointF(5, 5), .Color = Color.Black, .Pen = Pens.Black, .Angle = 30}
+            text.Draw(g)
+            Dim after = g.Transform.Elements
+            For i = 0 To 5
+                Assert.Equal(before(i), after(i), 3)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HeadingTreeShowsTheNotesHeadings()
+        Dim f = StartNotes(NotesFolder("plan.md", "# Top" & vbCrLf & "text" & vbCrLf & "## Sub one" & vbCrLf & "## Sub two" & vbCrLf & "# Second"))
+        OpenNote(f, "plan.md")
+        Dim tree = PerpetualNote.My.MyProject.Forms.frmHeadingTree
+        tree.Show()
+        tree.PopulateHeadingTree()
+        Assert.Equal({"Top", "Second"}, tree.mvw.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Equal({"Sub one", "Sub two"}, tree.mvw.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Contains("copied", AnswerDialogs(Sub() tree.mnuCopyTree.PerformClick()).Single())
+        Assert.Contains(vbTab & "Sub one", Clipboard.GetText())
+        tree.Close()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub NoteBoardSavesAndOpensALayout()
+        Dim folder = NotesFolder("a.rtf", RtfNote("board note"))
+        Dim board = PerpetualNote.My.MyProject.Forms.frmBoard
+        board.Show()
+        Invoke(board, "CreateRtfPanelAt", New Point(30, 40), IO.Path.Combine(folder, "a.rtf"), New Size(200, 120))
+        Dim layout = IO.Path.Combine(TempFolder(), "my.board")
+        AnswerDialogs(Sub() Invoke(board, "SaveLayoutToFile", layout))
+        board.ClearAllToolStripMenuItem.PerformClick()
+        Assert.Empty(board.Controls.OfType(Of Panel))
+        Invoke(board, "LoadLayoutFromFile", layout)
+        Dim panel = board.Controls.OfType(Of Panel).Single()
+        Assert.Equal(New Rectangle(30, 40, 200, 120), panel.Bounds)
+        Assert.Contains("board note", DirectCast(panel.Controls(0), RichTextBox).Text)
+        board.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SettingsShowAndUpdateTheConfigFile()
+        Dim f = StartNotes(NotesFolder())
+        Dim config = PerpetualNote.My.MyProject.Forms.frmConfig
+        config.Show()
+        Assert.Equal(f.FolderPathForNotes, config.txtFolderPath.Text)
+        config.txtFavSym.Text = "✓"
+        config.btnUpdate.PerformClick()
+        Dim saved = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
+        Assert.Equal("✓", saved.AppSettings.Settings("FavSymbol").Value)
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceChangesTheNote()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewRTF.PerformClick()
+        f.rtb.Text = "red fox, red hen"
+        Dim r = PerpetualNote.My.MyProject.Forms.frmReplace
+        r.Show()
+        r.txtFind.Text = "red"
+        r.txtReplace.Text = "blue"
+        r.btnReplace.PerformClick()
+        Assert.Equal("blue fox, blue hen", f.rtb.Text.TrimEnd())
+        f.rtb.Clear()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub TimerCountsAndItsAlarmFires()
+        Dim t = PerpetualNote.My.MyProject.Forms.frmTimer
+        t.Show()
+        ' The test drives the ticks itself.
+        t.Timer1.Enabled = False
+        t.dtp.Value = t.dtp.Value.Date.AddSeconds(1)
+        t.txtReminder.Text = "tea is ready"
+        t.btnStart.PerformClick()
+        Threading.Thread.Sleep(1100)
+        Dim seen = AnswerDialogs(Sub() Invoke(t, "Timer1_Tick", t.Timer1, EventArgs.Empty))
+        Assert.Equal("00:00:01", t.lblTime.Text)
+        Assert.Contains("tea is ready", seen.Single())
+        t.btnStop.PerformClick()
+        t.btnReset.PerformClick()
+        Invoke(t, "Timer1_Tick", t.Timer1, EventArgs.Empty)
+        Assert.Equal("00:00:00", t.lblTime.Text)
+        t.Close()
+    End Sub
+End Class
