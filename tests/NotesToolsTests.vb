@@ -1,0 +1,158 @@
+Imports System.IO.Compression
+Imports Xunit
+Imports PerpetualNote
+
+''' <summary>
+''' Mono's RichTextBox keeps no tables, pictures, objects or back colours: those jobs are checked
+''' on what reaches the note's text, and on running without an error.
+''' </summary>
+Public Class NotesToolsTests
+    <Fact>
+    Public Sub BoldOnMixedFontsKeepsEachFont()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewRTF.PerformClick()
+        f.rtb.Text = "abc def"
+        f.rtb.Select(0, 3)
+        f.rtb.SelectionFont = New Font("DejaVu Serif", 14)
+        f.rtb.Select(0, 7)
+        Assert.Null(f.rtb.SelectionFont)
+        f.mnuFormatBold.PerformClick()
+        f.rtb.Select(1, 1)
+        Assert.True(f.rtb.SelectionFont.Bold)
+        Assert.Equal("DejaVu Serif", f.rtb.SelectionFont.Name)
+        f.rtb.Select(5, 1)
+        Assert.True(f.rtb.SelectionFont.Bold)
+        Assert.Equal("DejaVu Sans", f.rtb.SelectionFont.Name)
+        f.rtb.Select(0, 7)
+        f.mnuFormatBold.PerformClick()
+        f.rtb.Select(5, 1)
+        Assert.False(f.rtb.SelectionFont.Bold)
+        f.rtb.Clear()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub TablesImagesAndAttachmentsGoIn()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewRTF.PerformClick()
+        Clipboard.SetText("x,y" & vbLf & "z,w")
+        f.mnuDelimTextTable.PerformClick()
+        Assert.Equal("xy" & vbLf & "zw", f.rtb.Text.Trim())
+        Dim errors As New List(Of String)
+        For Each cols In {2, 4}
+            f.RTBAddTable(cols, 1)
+        Next
+        Dim png = IO.Path.Combine(TempFolder(), "pic.png")
+        Using b As New Bitmap(8, 8)
+            b.Save(png)
+        End Using
+        Dim attachment = IO.Path.Combine(TempFolder(), "notes.txt")
+        IO.File.WriteAllText(attachment, "attached")
+        For Each file In {png, attachment}
+            Dim seen = AnswerDialogs(Sub() f.mnuInsertImage.PerformClick(), file)
+            Assert.Single(seen)
+        Next
+        f.rtb.Clear()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub SpellingSuggestionMenuOffersOneCandidateOrNone()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewRTF.PerformClick()
+        f.rtb.Text = "houze"
+        f.rtb.Select(1, 0)
+        Dim dict = DirectCast(GetField(f, "dict"), Dictionary(Of String, String))
+        Dim menu = DirectCast(GetField(f, "DictContextMenu"), ContextMenuStrip)
+        dict.Clear()
+        dict("house") = "house"
+        Assert.Empty(AnswerDialogs(Sub() Invoke(f, "rtb_KeyDown", f.rtb, New KeyEventArgs(Keys.F7 Or Keys.Shift))))
+        Assert.Equal({"house"}, menu.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+        menu.Close()
+        f.rtb.Select(0, 5)
+        menu.Items(0).PerformClick()
+        Assert.Equal("house", f.rtb.Text.Trim())
+        dict.Clear()
+        dict("apple") = "apple"
+        f.rtb.Select(1, 0)
+        Assert.Empty(AnswerDialogs(Sub() Invoke(f, "rtb_KeyDown", f.rtb, New KeyEventArgs(Keys.F7 Or Keys.Shift))))
+        Assert.Equal({"No spelling suggestion"}, menu.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+        menu.Close()
+        menu.Items(0).PerformClick()
+        Assert.Equal("house", f.rtb.Text.Trim())
+        f.rtb.Clear()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub IndexRowsFollowDeleteAndStayOutsideTheNotesFolder()
+        Dim f = StartNotes(NotesFolder("a.txt", "alpha", "b.txt", "beta"))
+        AnswerDialogs(Sub() f.mnuBuildIndex.PerformClick(), "Yes")
+        Invoke(f, "UpdateIndexDB", f.DBfilepath, "a.txt", 1)
+        Assert.DoesNotContain("a.txt", DirectCast(Invoke(f, "FindNotesIndexDb", "1=1"), List(Of String)))
+        ' A note of another folder leaves the index as it is.
+        Dim other = TempFolder()
+        IO.File.WriteAllText(IO.Path.Combine(other, "c.txt"), "gamma")
+        Invoke(f, "ChangeNotesFolder", other)
+        OpenNote(f, "c.txt")
+        f.box.AppendText("x")
+        f.mnuFileSave.PerformClick()
+        Assert.Equal({"b.txt"}, DirectCast(Invoke(f, "FindNotesIndexDb", "1=1"), List(Of String)))
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub TagListShowsTagsFromTheIndexAndFromTheWorkerThread()
+        Dim f = StartNotes(NotesFolder("a.txt", "A" & vbCrLf & "[work]" & vbCrLf & "[[b.txt]]", "b.txt", "B" & vbCrLf & "[work]"))
+        AnswerDialogs(Sub() f.mnuBuildIndex.PerformClick(), "Yes")
+        For Each fast In {1, 0}
+            f.gFastSearchEnabled = fast
+            Dim seen = AnswerDialogs(Sub()
+                                         f.TagListToolStripMenuItem.PerformClick()
+                                         For i = 1 To 30
+                                             Application.DoEvents()
+                                             Threading.Thread.Sleep(50)
+                                         Next
+                                     End Sub, "Yes")
+            Assert.Contains(seen, Function(s) s.StartsWith("Tags & Backlinks"))
+        Next
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub LinksOpenNotesAndGoBack()
+        Dim folder = NotesFolder("a.rtf", RtfNote("A"), "b.rtf", RtfNote("Bee note"))
+        Dim f = StartNotes(folder)
+        OpenNote(f, "a.rtf")
+        Invoke(f, "rtb_LinkClicked", f.rtb, New LinkClickedEventArgs(New Uri(IO.Path.Combine(folder, "b.rtf")).AbsoluteUri))
+        Assert.StartsWith("Bee note", f.rtb.Text)
+        Assert.True(f.tlbRefererNote.Available)
+        ' The mouse's back button does what the go-back button does.
+        Invoke(f, "rtb_MouseUp", f.rtb, New MouseEventArgs(MouseButtons.XButton1, 1, 0, 0, 0))
+        Assert.StartsWith("A", f.rtb.Text)
+        Assert.False(f.tlbRefererNote.Available)
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub ImportDocxWithoutWordAndExportHtml()
+        Dim docx = IO.Path.Combine(TempFolder(), "letter.docx")
+        Using z = ZipFile.Open(docx, ZipArchiveMode.Create)
+            Using w As New IO.StreamWriter(z.CreateEntry("word/document.xml").Open())
+                w.Write("<w:document xmlns:w=""http://schemas.openxmlformats.org/wordprocessingml/2006/main""><w:body><w:p><w:r><w:t>Dear reader</w:t></w:r></w:p></w:body></w:document>")
+            End Using
+        End Using
+        Dim folder = NotesFolder("page.rtf", RtfNote("Page title", "body text"))
+        Dim f = StartNotes(folder)
+        AnswerDialogs(Sub() f.mnuImportDocx.PerformClick(), "Yes", docx)
+        Assert.Contains("Dear reader", f.rtb.Text)
+        Assert.Null(f.CurrentlySelectedFile)
+        f.rtb.Clear()
+        OpenNote(f, "page.rtf")
+        Dim html = IO.Path.Combine(TempFolder(), "page.html")
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        AnswerDialogs(Sub() f.mnuExportHtml.PerformClick(), html, "{Cancel}")
+        Assert.Contains("body text", IO.File.ReadAllText(html))
+        CloseNotes(f)
+    End Sub
+End Class
