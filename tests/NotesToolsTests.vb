@@ -135,6 +135,13 @@ Public Class NotesToolsTests
     End Sub
 
     <Fact>
+    Public Sub NotesFolderOpensThroughTheFileManagerStandIn()
+        Dim f = StartNotes(NotesFolder())
+        Assert.Empty(AnswerDialogs(Sub() f.mnuExplorer.PerformClick()))
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
     Public Sub ImportDocxWithoutWordAndExportHtml()
         Dim docx = IO.Path.Combine(TempFolder(), "letter.docx")
         Using z = ZipFile.Open(docx, ZipArchiveMode.Create)
