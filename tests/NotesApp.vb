@@ -2,15 +2,14 @@ Imports System.Configuration
 Imports PerpetualNote
 
 ''' <summary>
-''' Starts the notes app's main window as the program does (My.Forms' default instance) on a notes
-''' folder the test makes, with the settings written the way its first run writes them.
+''' Starts the notes app's main window as the program does (My.Forms' default instance) on the
+''' configured notes folder, which each test fills with its own notes.
 ''' </summary>
 Public Module NotesApp
     ''' <summary>
-    ''' The configured notes folder, emptied and filled with the given notes. Mono's ConfigurationManager
-    ''' reads appSettings once per run, so every test uses this one folder.
+    ''' The configured notes folder (the build sets it), emptied and filled with the given notes.
     ''' </summary>
-    Public ReadOnly NotesFolderPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "pn_notes_under_test")
+    Public ReadOnly NotesFolderPath As String = ConfigurationManager.AppSettings("FolderPathForNotes")
 
     Public Function NotesFolder(ParamArray notes() As String) As String
         Dim folder = NotesFolderPath
@@ -26,21 +25,12 @@ Public Module NotesApp
         Return "{\rtf1\ansi{\fonttbl{\f0 DejaVu Sans;}}\f0 " & String.Join("\par ", lines) & "\par}"
     End Function
 
-    Private configured As Boolean
-
-    Private Sub SetSetting(key As String, value As String)
-        Dim config = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
-        config.AppSettings.Settings(key).Value = value
-        config.Save(ConfigurationSaveMode.Modified)
-        ConfigurationManager.RefreshSection("appSettings")
-    End Sub
-
+    ''' <param name="folder">The configured notes folder, as NotesFolder returns it.</param>
     Public Function StartNotes(folder As String, Optional fastSearch As Integer = 1) As frmMain
         For Each open In Application.OpenForms.OfType(Of frmMain).ToList()
             CloseNotes(open)
         Next
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        If Not configured Then SetSetting("FolderPathForNotes", folder) : configured = True
         Dim f = PerpetualNote.My.MyProject.Forms.frmMain
         f.Show()
         Application.DoEvents()

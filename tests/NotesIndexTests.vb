@@ -70,6 +70,9 @@ Public Class NotesIndexTests
         AnswerDialogs(Sub() f.mnuRenameNote.PerformClick(), "Delta", "OK")
         Assert.True(Rows(f).ContainsKey("Delta.txt"))
         Assert.False(Rows(f).ContainsKey("Beta.txt"))
+        OpenNote(f, "Delta.txt")
+        AnswerDialogs(Sub() f.mnuSaveTarget.PerformClick(), IO.Path.Combine(NotesFolderPath, "Epsilon.txt"))
+        Assert.Contains("kiwi", Rows(f)("Epsilon.txt"))
         ' With fast search off the index is left alone.
         OpenNote(f, "Gamma.md")
         f.gFastSearchEnabled = 0

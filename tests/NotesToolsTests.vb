@@ -38,7 +38,6 @@ Public Class NotesToolsTests
         Clipboard.SetText("x,y" & vbLf & "z,w")
         f.mnuDelimTextTable.PerformClick()
         Assert.Equal("xy" & vbLf & "zw", f.rtb.Text.Trim())
-        Dim errors As New List(Of String)
         For Each cols In {2, 4}
             f.RTBAddTable(cols, 1)
         Next
