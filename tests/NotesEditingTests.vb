@@ -34,6 +34,18 @@ Public Class NotesEditingTests
     End Sub
 
     <Fact>
+    Public Sub FindAllReachesAMatchAtTheStart()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewRTF.PerformClick()
+        f.rtb.Text = "word then more"
+        f.rtb.Select(10, 0)
+        AnswerDialogs(Sub() f.mnuEditFind.PerformClick(), "word")
+        Assert.Equal({0, 4}, {f.rtb.SelectionStart, f.rtb.SelectionLength})
+        f.rtb.Clear()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
     Public Sub CalculatorPutsTheResultAfterTheSelection()
         Dim f = StartNotes(NotesFolder())
         f.mnuNewPTN.PerformClick()
