@@ -70,6 +70,18 @@ Public Class DoodlTests
     End Sub
 
     <Fact>
+    Public Sub EmptyTextEntryKeepsTheNextToolChosen()
+        Dim f = NewDoodl()
+        AnswerDialogs(Sub() f.ToolStripAddText.PerformClick(), "")
+        f.DrawRectangle.PerformClick()
+        Drag(f, 20, 20, 120, 120)
+        Dim bmp = Drag(f, 200, 20, 300, 120)
+        Assert.True(Inked(bmp, 70, 20) AndAlso Inked(bmp, 250, 20))
+        Assert.StartsWith("Rectangle", f.ToolStripStatusLabel1.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub EraserAndQuickColours()
         Dim f = NewDoodl()
         f.ToolStripColorRed.PerformClick()
@@ -125,28 +137,57 @@ Public Class DoodlTests
         Dim f = NewDoodl()
         Drag(f, 20, 20, 120, 20)
         f.ToolStripCopy.PerformClick()
+        ' Mono reports the image but hands none back, so Paste cannot be checked here.
         Assert.True(Clipboard.ContainsImage())
-        ' Mono reports the image but hands none back, so paste clears the canvas here.
-        f.ToolStripPaste.PerformClick()
         f.Close()
     End Sub
 
     <Theory>
-    <InlineData("")>
-    <InlineData("#PN#")>
     <InlineData("image")>
-    Public Sub StartsWithEachKindOfArgument(arg As String)
+    <InlineData("missing")>
+    <InlineData("#PN#")>
+    <InlineData("")>
+    Public Sub EachStartArgumentShowsItsResult(arg As String)
+        Application.DoEvents()
+        Dim png = IO.Path.Combine(TempFolder(), "start.png")
         If arg = "image" Then
-            arg = IO.Path.Combine(TempFolder(), "start.png")
-            Using b As New Bitmap(40, 40)
-                b.Save(arg)
+            Using b As New Bitmap(100, 100)
+                Graphics.FromImage(b).Clear(Color.Red)
+                b.Save(png)
             End Using
         End If
-        Using p = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ " & arg) With {.UseShellExecute = False, .RedirectStandardError = True})
-            Threading.Thread.Sleep(4000)
-            Assert.False(p.HasExited)
-            p.Kill()
-            p.WaitForExit()
+        Dim args = If(arg = "#PN#" OrElse arg = "", arg, png)
+        Using p = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ " & args) With {.UseShellExecute = False})
+            Try
+                If arg = "missing" Then
+                    Assert.NotEmpty(XSearch("--sync --name ^Open$"))
+                    Return
+                End If
+                Dim shell = XSearch("--sync --onlyvisible --name ^Doodl$ getwindowgeometry --shell").Split(ChrW(10))
+                Dim x = CInt(shell(1).Substring(2)), y = CInt(shell(2).Substring(2))
+                Threading.Thread.Sleep(1500)
+                If arg = "image" Then
+                    Using screen As New Bitmap(1, 1)
+                        Graphics.FromImage(screen).CopyFromScreen(x + 50, y + 60, 0, 0, New Size(1, 1))
+                        Assert.Equal(Color.Red.ToArgb(), screen.GetPixel(0, 0).ToArgb())
+                    End Using
+                Else
+                    ' The first toolbar button: with #PN# it copies the picture and exits, else it is New/Clear.
+                    XSearch("--name ^Doodl$ mousemove --window %1 12 12 click 1")
+                    Assert.Equal(arg = "#PN#", p.WaitForExit(4000))
+                End If
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Runs xdotool's search (and what follows it) on the tests' display; gives what it prints.
+    ''' </summary>
+    Private Shared Function XSearch(args As String) As String
+        Using p = Process.Start(New ProcessStartInfo("timeout", "15 xdotool search " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return p.StandardOutput.ReadToEnd()
+        End Using
+    End Function
 End Class

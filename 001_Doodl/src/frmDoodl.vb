@@ -299,7 +299,8 @@ Public Class frmDoodl
                 ' draws the shape or text from these coordinates.
                 xUp = e.X
                 yUp = e.Y
-                bPlaceText = bDrawText
+                ' Text is placed only when Paint's order reaches it, that is when no other tool is chosen.
+                bPlaceText = bDrawText And Not (bDrawLine Or bDrawRectangle Or bDrawEllipse)
 
                 Dim bmp As New Bitmap(pix.Width, pix.Height)
                 pix.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
