@@ -41,8 +41,8 @@ Public Module NotesApp
     ''' <summary>
     ''' Quits the window as the user does; Mono closes it from the message queue.
     ''' </summary>
-    Public Sub CloseNotes(f As frmMain)
-        f.Close()
+    Public Sub CloseNotes(f As frmMain, Optional viaMenu As Boolean = False)
+        If viaMenu Then f.mnuFileExit.PerformClick() Else f.Close()
         For i = 1 To 100
             If f.IsDisposed Then Exit For
             Application.DoEvents()

@@ -25,20 +25,26 @@ Public Class NotesCoreTests
     End Sub
 
     <Fact>
-    Public Sub NewNotesAreSavedAsUntitledOnQuit()
-        Dim folder = NotesFolder()
+    Public Sub QuitSavesTheEditedNoteAndNewNotesAsUntitled()
+        Dim folder = NotesFolder("a.txt", "a")
         Dim f = StartNotes(folder)
+        OpenNote(f, "a.txt")
+        f.box.AppendText(" edited")
+        CloseNotes(f, viaMenu:=True)
+        Assert.EndsWith(" edited", IO.File.ReadAllText(IO.Path.Combine(folder, "a.txt")))
+        f = StartNotes(folder)
         f.mnuNewRTF.PerformClick()
         Assert.Equal(1, f.DetectFileType())
         f.rtb.Text = "Rich idea" & vbLf & "body"
-        CloseNotes(f)
+        CloseNotes(f, viaMenu:=True)
         Assert.True(IO.File.Exists(IO.Path.Combine(folder, "~ Rich idea.rtf")))
         f = StartNotes(folder)
         f.mnuNewPTN.PerformClick()
         Assert.Equal(2, f.DetectFileType())
-        f.box.Text = "Plain idea" & vbCrLf & "body"
-        CloseNotes(f)
-        Assert.Equal("Plain idea" & vbCrLf & "body", IO.File.ReadAllText(IO.Path.Combine(folder, "~ Plain idea.txt")))
+        ' Mono's text box ends a typed line with LF alone.
+        f.box.Text = "Plain idea" & vbLf & "body"
+        CloseNotes(f, viaMenu:=True)
+        Assert.Equal("Plain idea" & vbLf & "body", IO.File.ReadAllText(IO.Path.Combine(folder, "~ Plain idea.txt")))
     End Sub
 
     <Fact>
@@ -100,8 +106,10 @@ Public Class NotesCoreTests
         Dim seen = AnswerDialogs(Sub() f.mnuHelpAbout.PerformClick())
         Assert.Contains("Version", seen.Single())
         f.mnuHelpDisplay.PerformClick()
-        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(x) x.Name = "HelpForm")
-        Application.OpenForms("HelpForm").Close()
+        Application.DoEvents()
+        Dim help = Application.OpenForms("HelpForm")
+        Assert.StartsWith("Perpetual Notes help", help.Controls.OfType(Of RichTextBox).Single().Text)
+        help.Close()
         f.mnuCalendar.PerformClick()
         Assert.True(PerpetualNote.My.MyProject.Forms.frmCalendar.Visible)
         PerpetualNote.My.MyProject.Forms.frmCalendar.Close()

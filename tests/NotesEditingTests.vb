@@ -46,6 +46,17 @@ Public Class NotesEditingTests
     End Sub
 
     <Fact>
+    Public Sub FindAndFindNextSelectEachMatch()
+        Dim f = StartNotes(NotesFolder("fox.rtf", RtfNote("red fox, red hen")))
+        OpenNote(f, "fox.rtf")
+        AnswerDialogs(Sub() f.mnuFind.PerformClick(), "red")
+        Assert.Equal({0, 3}, {f.rtb.SelectionStart, f.rtb.SelectionLength})
+        f.mnuFindNext.PerformClick()
+        Assert.Equal({9, 3}, {f.rtb.SelectionStart, f.rtb.SelectionLength})
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
     Public Sub CalculatorPutsTheResultAfterTheSelection()
         Dim f = StartNotes(NotesFolder())
         f.mnuNewPTN.PerformClick()

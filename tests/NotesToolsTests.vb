@@ -85,9 +85,13 @@ Public Class NotesToolsTests
 
     <Fact>
     Public Sub IndexRowsFollowDeleteAndStayOutsideTheNotesFolder()
-        Dim f = StartNotes(NotesFolder("a.txt", "alpha", "b.txt", "beta"))
+        Dim folder = NotesFolder("a.txt", "alpha", "b.txt", "beta")
+        Dim f = StartNotes(folder)
         AnswerDialogs(Sub() f.mnuBuildIndex.PerformClick(), "Yes")
-        Invoke(f, "UpdateIndexDB", f.DBfilepath, "a.txt", 1)
+        OpenNote(f, "a.txt")
+        f.lvFiles.SelectedItems(0).Focused = True
+        AnswerDialogs(Sub() f.mnuDeleteNote.PerformClick(), "Yes")
+        Assert.False(IO.File.Exists(IO.Path.Combine(folder, "a.txt")))
         Assert.DoesNotContain("a.txt", DirectCast(Invoke(f, "FindNotesIndexDb", "1=1"), List(Of String)))
         ' A note of another folder leaves the index as it is.
         Dim other = TempFolder()
@@ -141,17 +145,34 @@ Public Class NotesToolsTests
     End Sub
 
     <Fact>
+    Public Sub OpenInExternalAppHandsItAnExistingFile()
+        Dim folder = NotesFolder("a.txt", "a")
+        Dim f = StartNotes(folder)
+        OpenNote(f, "a.txt")
+        Dim app = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RecordArgument.exe")
+        IO.File.Delete(app & ".txt")
+        AnswerDialogs(Sub() f.UsingOtherApplicationToolStripMenuItem.PerformClick(), app)
+        For i = 1 To 50
+            If IO.File.Exists(app & ".txt") Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(200)
+        Assert.Equal(IO.Path.Combine(folder, "a.txt"), IO.File.ReadAllText(app & ".txt"))
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
     Public Sub ImportDocxWithoutWordAndExportHtml()
         Dim docx = IO.Path.Combine(TempFolder(), "letter.docx")
         Using z = ZipFile.Open(docx, ZipArchiveMode.Create)
             Using w As New IO.StreamWriter(z.CreateEntry("word/document.xml").Open())
-                w.Write("<w:document xmlns:w=""http://schemas.openxmlformats.org/wordprocessingml/2006/main""><w:body><w:p><w:r><w:t>Dear reader</w:t></w:r></w:p></w:body></w:document>")
+                w.Write("<w:document xmlns:w=""http://schemas.openxmlformats.org/wordprocessingml/2006/main""><w:body><w:p><w:r><w:t>Dear reader C:\temp {x} Café</w:t></w:r></w:p></w:body></w:document>")
             End Using
         End Using
         Dim folder = NotesFolder("page.rtf", RtfNote("Page title", "body text"))
         Dim f = StartNotes(folder)
         AnswerDialogs(Sub() f.mnuImportDocx.PerformClick(), "Yes", docx)
-        Assert.Contains("Dear reader", f.rtb.Text)
+        Assert.Contains("Dear reader C:\temp {x} Café", f.rtb.Text)
         Assert.Null(f.CurrentlySelectedFile)
         f.rtb.Clear()
         OpenNote(f, "page.rtf")

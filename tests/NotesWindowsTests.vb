@@ -33,6 +33,9 @@ Public Class NotesWindowsTests
         Invoke(d, "FileSave")
         Assert.Equal(IO.File.ReadAllText(file), IO.File.ReadAllText(again))
         d.ToolStripUndo.PerformClick()
+        d.ToolStripAbout.PerformClick()
+        Application.DoEvents()
+        Assert.Contains("press & drag", Application.OpenForms("DoodlHelp").Controls.OfType(Of RichTextBox).Single().Text)
         d.Close()
     End Sub
 
@@ -98,16 +101,17 @@ Public Class NotesWindowsTests
 
     <Fact>
     Public Sub ReplaceChangesTheNote()
-        Dim f = StartNotes(NotesFolder())
-        f.mnuNewRTF.PerformClick()
-        f.rtb.Text = "red fox, red hen"
+        Dim folder = NotesFolder("fox.rtf", RtfNote("red fox, red hen"), "b.txt", "b")
+        Dim f = StartNotes(folder)
+        OpenNote(f, "fox.rtf")
         Dim r = PerpetualNote.My.MyProject.Forms.frmReplace
         r.Show()
         r.txtFind.Text = "red"
         r.txtReplace.Text = "blue"
         r.btnReplace.PerformClick()
         Assert.Equal("blue fox, blue hen", f.rtb.Text.TrimEnd())
-        f.rtb.Clear()
+        OpenNote(f, "b.txt")
+        Assert.Contains("blue fox, blue hen", IO.File.ReadAllText(IO.Path.Combine(folder, "fox.rtf")))
         CloseNotes(f)
     End Sub
 

@@ -100,7 +100,7 @@ Module Docx
                             End If
 
                             If node.LocalName = "t" Then
-                                sb.Append(" " & node.InnerText)
+                                sb.Append(" " & RtfText(node.InnerText))
                                 If Isbold Then
                                     sb.Append("\b0")
                                     Isbold = False
@@ -146,7 +146,7 @@ Module Docx
                                 For Each tp As XmlNode In tc
                                     For Each node As XmlNode In tp
                                         If node.LocalName = "t" Then
-                                            sb.Append(" " & node.InnerText)
+                                            sb.Append(" " & RtfText(node.InnerText))
                                         End If
                                     Next
                                 Next
@@ -170,6 +170,25 @@ Module Docx
 
         Return finalText
 
+    End Function
+
+    ''' <summary>
+    ''' Text as RTF needs it: \, { and } escaped, characters above 127 as \uN?.
+    ''' </summary>
+    Private Function RtfText(text As String) As String
+        Dim sb As New StringBuilder()
+        For Each c As Char In text
+            Dim n As Integer = AscW(c)
+            If c = "\"c Or c = "{"c Or c = "}"c Then
+                sb.Append("\" & c)
+            ElseIf n > 127 Then
+                ' RTF takes the code as a signed 16-bit number.
+                sb.Append("\u" & If(n > 32767, n - 65536, n) & "?")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
     End Function
 
     Public Function WordAvailable() As Boolean

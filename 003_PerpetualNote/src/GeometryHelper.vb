@@ -117,6 +117,9 @@ Public Module GeometryHelper
             Dim rtb As New RichTextBox()
             rtb.Dock = DockStyle.Fill
             rtb.BorderStyle = BorderStyle.None
+            ' The text goes in after Show: Mono's RichTextBox fails when it is shown already holding text.
+            NewForm.Controls.Add(rtb)
+            NewForm.Show()
             ' If the RichTextBox rejects the markup, the raw RTF is shown as plain text instead of
             ' an exception reaching the caller.
             Try
@@ -124,9 +127,6 @@ Public Module GeometryHelper
             Catch ex As Exception
                 rtb.Text = rtf
             End Try
-
-            NewForm.Controls.Add(rtb)
-            NewForm.Show()
         End If
     End Sub
 End Module

@@ -140,7 +140,8 @@ Public Class frmConfig
                     MessageBox.Show("The search index will now be built.", "Build search index", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     frmMain.BuildNotesIndex(frmMain.DBfilepath)
                     MessageBox.Show("Please restart application.", "App restart required", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    Application.Exit()
+                    ' The main form closes (and saves) once this dialog has ended; under a modal dialog it ignores Close.
+                    frmMain.BeginInvoke(New MethodInvoker(AddressOf frmMain.Close))
                 End If
             End If
             Me.Close()

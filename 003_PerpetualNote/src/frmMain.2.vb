@@ -279,12 +279,12 @@ Partial Public Class frmMain
 
             Dim aText() As String = Nothing
             If (DetectFileType() = 1) Then
-                ' Rich text lines end in LF. The textbox uses CRLF, so splitting on CR keeps the
-                ' first line free of line-break characters.
+                ' Rich text lines end in LF. The textbox uses CRLF (LF alone under Mono), so splitting
+                ' on CR and LF keeps the first line free of line-break characters.
                 aText = rtb.Text.Split(vbLf) ' RTB
             Else
                 If (DetectFileType() = 2) Then ' TEXT box
-                    aText = box.Text.Split(vbCr)
+                    aText = box.Text.Split(vbCrLf.ToCharArray())
                 End If
             End If
             ' If the file type is neither 1 nor 2, aText is Nothing and this throws. The Catch
@@ -656,7 +656,7 @@ SearchDone:
                 rtb.Focus()
                 gWordToFind = InputBox("What to search for?", "Find", GetDefaultFindText)
                 If gWordToFind = "" Then Exit Sub
-                ' Find selects the match in rtb and returns its start, or -1 when there is none.
+                ' Find returns the match's start, or -1 when there is none; the match is selected below.
                 gLastFindPos = rtb.Find(gWordToFind, RichTextBoxFinds.None)
             ElseIf FindNext = True Then
                 ' The search box's first word is used only when the box has at least 3 characters.
@@ -682,6 +682,10 @@ SearchDone:
 
             If gLastFindPos = -1 Then
                 MessageBox.Show("Searched string not found.", "Find", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Else
+                ' .NET's Find selects the match itself; Mono's only returns its position.
+                rtb.Select(gLastFindPos, gWordToFind.Length)
+                rtb.ScrollToCaret()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Find error", MessageBoxButtons.OK, MessageBoxIcon.Error)

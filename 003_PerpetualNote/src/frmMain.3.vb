@@ -630,7 +630,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuFileExit_Click(sender As Object, e As EventArgs) Handles mnuFileExit.Click
-        Application.Exit()
+        ' Closing the main form ends the program through FormClosed, which saves the notes.
+        Me.Close()
     End Sub
 
     Private Sub mnuHelpAbout_Click(sender As Object, e As EventArgs) Handles mnuHelpAbout.Click

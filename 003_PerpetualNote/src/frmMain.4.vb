@@ -333,9 +333,6 @@ Partial Public Class frmMain
                 .BackColor = Color.FloralWhite,
                 .ReadOnly = True
             }
-            ' The relative file name resolves against the process's current directory.
-            helpText.LoadFile("Perpetual Notes help.rtf")
-
             Dim helpForm As New Form()
             helpForm.Name = "HelpForm"
             helpForm.MaximizeBox = False
@@ -344,8 +341,10 @@ Partial Public Class frmMain
             helpForm.Text = "Perpetual Notes Help"
             helpForm.Icon = ConvertBitmapToIcon(CType(My.Resources.ResourceManager.GetObject("book"), Bitmap))
             helpForm.Controls.Add(helpText)
-            helpText.LoadFile("Perpetual Notes help.rtf")
             helpForm.Show()
+            ' The text goes in after Show: Mono's RichTextBox fails when it is shown already holding text.
+            ' The relative file name resolves against the process's current directory.
+            helpText.LoadFile("Perpetual Notes help.rtf")
         Catch ex As Exception
             MessageBox.Show("Error displaying help file", "Help error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

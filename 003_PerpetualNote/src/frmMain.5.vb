@@ -415,8 +415,8 @@ Partial Public Class frmMain
                 Dim proc1 As New ProcessStartInfo()
                 proc1.FileName = openWithApp
                 ' The path is wrapped in quotes so a folder or file name with spaces arrives as
-                ' one argument.
-                proc1.Arguments = """" & CurrentlySelectedFile & """"
+                ' one argument, with the platform's separator for the other program.
+                proc1.Arguments = """" & CurrentlySelectedFile.Replace("\", Path.DirectorySeparatorChar) & """"
                 Process.Start(proc1)
                 ' This runs only after Process.Start returns. If the launch throws, the note is
                 ' left editable.

@@ -374,7 +374,7 @@ Partial Public Class frmMain
             lvFiles.Items.RemoveAt(selitemIndex)
             ' The note goes to the Recycle Bin and can be restored from there. Only error dialogs
             ' are shown during the delete.
-            My.Computer.FileSystem.DeleteFile(CurrentlySelectedFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            FileIO.FileSystem.DeleteFile(CurrentlySelectedFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
             ' removes from the search database
             UpdateIndexDB(DBfilepath, Path.GetFileName(CurrentlySelectedFile), 1)
             RefreshRTB()

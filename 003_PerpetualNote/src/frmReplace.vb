@@ -14,6 +14,8 @@ Public Class frmReplace
             Else
                 frmMain.rtb.Rtf = frmMain.rtb.Rtf.Replace(strFind, strReplace)
             End If
+            ' Mono raises no TextChanged for a new Rtf, so the note is marked as changed here.
+            frmMain.gContentChanged = True
             ' The dialog closes after a replace or an error, so each replace needs a fresh open.
             Me.Close()
         Catch exc As Exception
