@@ -14,25 +14,6 @@ Public Class ExporterTests
     End Function
 
     <Fact>
-    Public Sub ObsidianRunWritesTagAndBacklinkFiles()
-        Dim f = PNtoObsidianGraph.My.MyProject.Forms.Form1
-        f.Show()
-        f.txtDB.Text = SampleIndex()
-        Dim outDir = IO.Path.Combine(TempFolder(), "obsidian")
-        f.txtTagFolder.Text = outDir
-        Assert.Empty(AnswerDialogs(Sub() f.Button1.PerformClick()))
-        Assert.Equal({"[[Alpha.rtf]]", "[[Beta.txt]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "work.md")))
-        Assert.Equal({"[[Alpha.rtf]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "home.md")))
-        Assert.Equal({"[[Gamma.md]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "no_tag.md")))
-        Assert.Equal({"[[Beta.txt]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "Alpha.rtf.md")))
-        Assert.False(IO.File.Exists(IO.Path.Combine(outDir, "Beta.txt.md")))
-        Dim log = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PN_Obsidian.txt"))
-        Assert.Contains("Created Alpha.rtf.md with 1 entries.", log)
-        Assert.Equal("Run", f.Button1.Text)
-        f.Close()
-    End Sub
-
-    <Fact>
     Public Sub ObsidianRunErrorPaths()
         Dim f = PNtoObsidianGraph.My.MyProject.Forms.Form1
         f.Show()

@@ -53,6 +53,9 @@ Public Module Helpers
                     nextAnswer += 1
                     Dim wanted = If(answer = "{Cancel}", {"Cancel"}, {"OK", "Open", "Save", "Yes"})
                     If box IsNot Nothing AndAlso answer IsNot Nothing AndAlso answer <> "{Cancel}" Then box.Text = answer
+                    ' Mono's folder dialog: the answer is the folder chosen in its tree.
+                    Dim tree = AllControls(f).OfType(Of TreeView).FirstOrDefault()
+                    If tree IsNot Nothing AndAlso answer IsNot Nothing AndAlso answer <> "{Cancel}" Then DirectCast(GetField(tree, "parentDialog"), FolderBrowserDialog).SelectedPath = answer
                     Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) wanted.Contains(b.Text.Replace("&", "")))
                     ' The dialog may belong to another thread (a worker's message box): answer it on its own.
                     Dim dialog = f
@@ -101,6 +104,18 @@ Public Module Helpers
             Next
         End Using
         Return db
+    End Function
+
+    ''' <summary>
+    ''' Waits for what RecordArgument.exe (or a copy of it at app) recorded of its argument.
+    ''' </summary>
+    Public Function RecordedArgument(app As String) As String
+        For i = 1 To 50
+            If IO.File.Exists(app & ".txt") Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(200)
+        Return IO.File.ReadAllText(app & ".txt")
     End Function
 
     Public Function TempFolder() As String

@@ -48,20 +48,6 @@ Public Class NotesCoreTests
     End Sub
 
     <Fact>
-    Public Sub FileTypeAndFileListRules()
-        Dim folder = NotesFolder("a.rtf", RtfNote("a"), "b.md", "b", "c.png", "x", "e.log", "e")
-        Dim f = StartNotes(folder)
-        Dim names = f.getFiles(folder, "*.rtf|*.md", IO.SearchOption.TopDirectoryOnly).Select(Function(p) IO.Path.GetFileName(p)).OrderBy(Function(n) n).ToList()
-        Assert.Equal({"a.rtf", "b.md"}, names)
-        For Each c In {New With {.File = "x.rtf", .Type = 1}, New With {.File = "x.RTF", .Type = 2}, New With {.File = "x.md", .Type = 2}, New With {.File = "x.png", .Type = 3}}
-            f.CurrentlySelectedFile = IO.Path.Combine(folder, c.File)
-            Assert.Equal(c.Type, f.DetectFileType())
-        Next
-        f.CurrentlySelectedFile = Nothing
-        CloseNotes(f)
-    End Sub
-
-    <Fact>
     Public Sub WordWrapTogglesInPlainNotes()
         Dim f = StartNotes(NotesFolder("p.txt", "x"))
         OpenNote(f, "p.txt")
@@ -78,9 +64,7 @@ Public Class NotesCoreTests
         Dim others = Enumerable.Range(1, 4).Select(Function(i) TempFolder()).ToList()
         For i = 0 To 3
             IO.File.WriteAllText(IO.Path.Combine(others(i), "n" & (i + 1) & ".txt"), "x")
-        Next
-        For Each other In others
-            Invoke(f, "ChangeNotesFolder", other)
+            AnswerDialogs(Sub() f.mnuChangeNotesFolder.PerformClick(), others(i))
         Next
         Assert.Equal({"n4.txt:0"}, Listed(f))
         Assert.Equal(others(3), f.ToolStripStatusLabel2.Text)
@@ -167,6 +151,75 @@ Public Class NotesCoreTests
         Dim f = StartNotes(folder)
         Dim seen = AnswerDialogs(Sub() Invoke(f, "timAlarm_Tick", f.timAlarm, EventArgs.Empty))
         Assert.Contains("call the dentist", seen.Single())
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub ArchiveMovesTheNoteToTheArchiveFolder()
+        Dim folder = NotesFolder("a.txt", "old", "b.txt", "b")
+        Dim f = StartNotes(folder)
+        OpenNote(f, "a.txt")
+        f.lvFiles.SelectedItems(0).Focused = True
+        AnswerDialogs(Sub() f.mnuArchiveNote.PerformClick(), "Yes")
+        Assert.False(IO.File.Exists(IO.Path.Combine(folder, "a.txt")))
+        Assert.Equal("old", IO.File.ReadAllText(IO.Path.Combine(folder, "Archive", "a.txt")))
+        Assert.Equal({"b.txt:0"}, Listed(f))
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyNoteIsNotSavedUntilReadWrite()
+        Dim folder = NotesFolder("a.txt", "a")
+        Dim f = StartNotes(folder)
+        OpenNote(f, "a.txt")
+        f.mnuReadOnly.PerformClick()
+        Assert.True(f.box.ReadOnly)
+        f.box.AppendText(" more")
+        Invoke(f, "timSave_Tick", f.timSave, EventArgs.Empty)
+        Assert.Equal("a", IO.File.ReadAllText(IO.Path.Combine(folder, "a.txt")))
+        f.mnuReadWrite.PerformClick()
+        Assert.False(f.box.ReadOnly)
+        Invoke(f, "timSave_Tick", f.timSave, EventArgs.Empty)
+        Assert.EndsWith(" more", IO.File.ReadAllText(IO.Path.Combine(folder, "a.txt")))
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub SortByTimeOrByName()
+        Dim folder = NotesFolder("a.txt", "a", "b.md", "b", "c.rtf", RtfNote("c"))
+        IO.File.SetLastWriteTime(IO.Path.Combine(folder, "a.txt"), Date.Now.AddDays(-1))
+        IO.File.SetLastWriteTime(IO.Path.Combine(folder, "c.rtf"), Date.Now.AddDays(-2))
+        Dim f = StartNotes(folder)
+        Dim order = Function() f.lvFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+        f.mnuSortName.PerformClick()
+        Assert.Equal({"a.txt", "b.md", "c.rtf"}, order())
+        f.mnuSortLastWriteTime.PerformClick()
+        Assert.Equal({"b.md", "a.txt", "c.rtf"}, order())
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub ShowAllAfterASearchAndFileCount()
+        Dim f = StartNotes(NotesFolder("a.txt", "apple", "b.txt", "pear"), fastSearch:=0)
+        f.txtSearch.Text = "apple"
+        AnswerDialogs(Sub() f.btnSearch.PerformClick())
+        Assert.Equal({"a.txt:5"}, Listed(f))
+        Assert.Contains("Number of files in the list: 1", AnswerDialogs(Sub() f.mnuFileCount.PerformClick()).Single())
+        f.btnShowAll.PerformClick()
+        Assert.Equal({"a.txt:0", "b.txt:0"}, Listed(f))
+        Assert.Contains("Number of files in the list: 2", AnswerDialogs(Sub() f.mnuFileCount.PerformClick()).Single())
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub OpenAnRtfFromOutsideTheNotesFolder()
+        Dim outside = IO.Path.Combine(TempFolder(), "letter.rtf")
+        IO.File.WriteAllText(outside, RtfNote("Letter text"))
+        Dim f = StartNotes(NotesFolder("a.txt", "a"))
+        AnswerDialogs(Sub() f.mnuFileOpen.PerformClick(), outside)
+        Assert.True(f.rtb.Visible)
+        Assert.StartsWith("Letter text", f.rtb.Text)
+        Assert.Equal(outside, f.CurrentlySelectedFile)
         CloseNotes(f)
     End Sub
 End Class

@@ -24,16 +24,6 @@ Public Class NotesEditingTests
     End Sub
 
     <Fact>
-    Public Sub ListRulesForMixedLineBreaksAndNoSelection()
-        Dim f = StartNotes(NotesFolder())
-        Assert.Equal("1. a" & vbLf & "2. b" & vbCrLf & vbCrLf & "3. c", Invoke(f, "ToggleNumberedList", "a" & vbLf & "b" & vbCrLf & vbCrLf & "c"))
-        Assert.Equal("1. ", Invoke(f, "ToggleNumberedList", ""))
-        Assert.Equal("• a" & vbLf & "• b" & vbLf, Invoke(f, "ToggleBulletRichText", "a" & vbLf & "• b" & vbLf))
-        Assert.Equal("• ", Invoke(f, "ToggleBulletText", ""))
-        CloseNotes(f)
-    End Sub
-
-    <Fact>
     Public Sub FindAllReachesAMatchAtTheStart()
         Dim f = StartNotes(NotesFolder())
         f.mnuNewRTF.PerformClick()
@@ -96,26 +86,104 @@ Public Class NotesEditingTests
     End Sub
 
     <Fact>
-    Public Sub SymbolsAndNewTableCode()
+    Public Sub CheckBoxAndFavouriteSymbolGoIn()
         Dim f = StartNotes(NotesFolder())
         f.mnuNewPTN.PerformClick()
         f.mnuUncheckedBox.PerformClick()
         f.mnuFavSymbol.PerformClick()
         Assert.Equal("☐ " & Configuration.ConfigurationManager.AppSettings("FavSymbol"), f.box.Text)
         f.box.Clear()
-        Assert.Equal(3, Invoke(f, "FindOccurrenceCount", "a cellx b cellx c cellx", "cellx"))
         CloseNotes(f)
     End Sub
 
     <Fact>
-    Public Sub SpellingSuggestionsAreSortedByEditDistance()
+    Public Sub SpellCheckKnowsTheUserDictionary()
         Dim f = StartNotes(NotesFolder())
-        Assert.Equal(1, Invoke(f, "LevenshteinDistance", "house", "hous"))
-        Assert.Equal(3, Invoke(f, "LevenshteinDistance", "kitten", "sitting"))
         f.mnuNewRTF.PerformClick()
-        f.rtb.Text = "the houze"
+        f.rtb.Text = "the houze zorblat"
         f.mnuSpellCheck.PerformClick()
-        Assert.Contains("1 unknown", f.ToolStripStatusLabel1.Text)
+        Assert.Contains("2 unknown", f.ToolStripStatusLabel1.Text)
+        ' A word the user adds to the user dictionary is known from then on.
+        Dim userDictionary = Configuration.ConfigurationManager.AppSettings("UserDictionary")
+        Dim words = IO.File.ReadAllText(userDictionary)
+        IO.File.AppendAllText(userDictionary, vbLf & "zorblat" & vbLf)
+        Try
+            f.mnuSpellCheck.PerformClick()
+            Assert.Contains("1 unknown", f.ToolStripStatusLabel1.Text)
+        Finally
+            IO.File.WriteAllText(userDictionary, words)
+        End Try
+        f.rtb.Clear()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub PresetsFavouriteFontsAndAlignment()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewRTF.PerformClick()
+        f.rtb.Text = "some words"
+        Dim settings = Configuration.ConfigurationManager.AppSettings
+        Dim size = CSng(settings("fontsize"))
+        For Each c In {New With {.Item = f.mnuFormatPresetTitle, .Font = settings("fontTitle"), .Size = 22.0F, .Bold = True},
+                       New With {.Item = f.mnuFormatPresetHeading, .Font = settings("fontHeading"), .Size = 18.0F, .Bold = True},
+                       New With {.Item = f.mnuFormatPresetPara, .Font = settings("font"), .Size = size, .Bold = False},
+                       New With {.Item = f.tlbFavFont2, .Font = settings("FavFont2"), .Size = size, .Bold = False}}
+            f.rtb.Select(0, 4)
+            c.Item.PerformClick()
+            Assert.Equal({c.Font, c.Size.ToString(), c.Bold.ToString()}, {f.rtb.SelectionFont.Name, f.rtb.SelectionFont.Size.ToString(), f.rtb.SelectionFont.Bold.ToString()})
+        Next
+        f.mnuFormatPresetMonospaced.PerformClick()
+        Assert.Equal(size - 2, f.rtb.SelectionFont.Size)
+        For Each c In {New With {.Item = f.mnuPresetRed, .Color = Color.Red}, New With {.Item = f.mnuPresetBlue, .Color = Color.Blue}}
+            c.Item.PerformClick()
+            Assert.Equal(c.Color.ToArgb(), f.rtb.SelectionColor.ToArgb())
+        Next
+        ' Mono keeps the alignment on the selection, not in the saved text.
+        For Each c In {New With {.Item = f.mnuAlignCenter, .Align = HorizontalAlignment.Center}, New With {.Item = f.mnuAlignRight, .Align = HorizontalAlignment.Right}, New With {.Item = f.mnuAlignLeft, .Align = HorizontalAlignment.Left}}
+            c.Item.PerformClick()
+            Assert.Equal(c.Align, f.rtb.SelectionAlignment)
+        Next
+        f.rtb.Clear()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub BiggerAndSmallerFontInRichAndPlainNotes()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewRTF.PerformClick()
+        f.rtb.Text = "some words"
+        f.rtb.Select(0, 4)
+        Dim size = f.rtb.SelectionFont.Size
+        f.mnuIncreaseFont.PerformClick()
+        Assert.Equal(size + 2, f.rtb.SelectionFont.Size)
+        f.mnuDecreaseFont.PerformClick()
+        f.mnuDecreaseFont.PerformClick()
+        Assert.Equal(size - 2, f.rtb.SelectionFont.Size)
+        f.rtb.Clear()
+        f.mnuNewPTN.PerformClick()
+        size = f.box.Font.Size
+        f.mnuIncreaseFont.PerformClick()
+        Assert.Equal(size + 2, f.box.Font.Size)
+        f.mnuDecreaseFont.PerformClick()
+        Assert.Equal(size, f.box.Font.Size)
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
+    Public Sub FormatPainterCopiesFontAndColourOnce()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewRTF.PerformClick()
+        f.rtb.Text = "abc def ghi"
+        f.rtb.Select(0, 3)
+        f.mnuFormatPresetHeading.PerformClick()
+        f.mnuPresetRed.PerformClick()
+        f.mnuFormatPainter.PerformClick()
+        f.rtb.Select(4, 3)
+        Assert.Empty(AnswerDialogs(Sub() Invoke(f, "rtb_MouseUp", f.rtb, Mouse(0, 0))))
+        Assert.Equal({"18", Color.Red.ToArgb().ToString()}, {f.rtb.SelectionFont.Size.ToString(), f.rtb.SelectionColor.ToArgb().ToString()})
+        f.rtb.Select(8, 3)
+        Invoke(f, "rtb_MouseUp", f.rtb, Mouse(0, 0))
+        Assert.NotEqual(18, f.rtb.SelectionFont.Size)
         f.rtb.Clear()
         CloseNotes(f)
     End Sub

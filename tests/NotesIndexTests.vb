@@ -92,9 +92,13 @@ Public Class NotesIndexTests
         o.txtDB.Text = f.DBfilepath
         Dim outDir = IO.Path.Combine(TempFolder(), "obsidian")
         o.txtTagFolder.Text = outDir
-        AnswerDialogs(Sub() o.Button1.PerformClick())
+        Assert.Empty(AnswerDialogs(Sub() o.Button1.PerformClick()))
         Assert.Equal({"[[Alpha.rtf]]", "[[Beta.txt]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "work.md")).OrderBy(Function(l) l))
+        Assert.Equal({"[[Alpha.rtf]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "home.md")))
+        Assert.Equal({"[[Gamma.md]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "no_tag.md")))
         Assert.Equal({"[[Beta.txt]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "Alpha.rtf.md")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(outDir, "Beta.txt.md")))
+        Assert.Contains("Created Alpha.rtf.md with 1 entries.", IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PN_Obsidian.txt")))
         o.Close()
     End Sub
 End Class

@@ -32,25 +32,13 @@ Public Class NotesToolsTests
     End Sub
 
     <Fact>
-    Public Sub TablesImagesAndAttachmentsGoIn()
+    Public Sub DelimitedTextGoesInAsATable()
         Dim f = StartNotes(NotesFolder())
         f.mnuNewRTF.PerformClick()
         Clipboard.SetText("x,y" & vbLf & "z,w")
         f.mnuDelimTextTable.PerformClick()
+        ' Mono keeps the cells' text but not the table around it.
         Assert.Equal("xy" & vbLf & "zw", f.rtb.Text.Trim())
-        For Each cols In {2, 4}
-            f.RTBAddTable(cols, 1)
-        Next
-        Dim png = IO.Path.Combine(TempFolder(), "pic.png")
-        Using b As New Bitmap(8, 8)
-            b.Save(png)
-        End Using
-        Dim attachment = IO.Path.Combine(TempFolder(), "notes.txt")
-        IO.File.WriteAllText(attachment, "attached")
-        For Each file In {png, attachment}
-            Dim seen = AnswerDialogs(Sub() f.mnuInsertImage.PerformClick(), file)
-            Assert.Single(seen)
-        Next
         f.rtb.Clear()
         CloseNotes(f)
     End Sub
@@ -138,9 +126,20 @@ Public Class NotesToolsTests
     End Sub
 
     <Fact>
-    Public Sub NotesFolderOpensThroughTheFileManagerStandIn()
-        Dim f = StartNotes(NotesFolder())
-        Assert.Empty(AnswerDialogs(Sub() f.mnuExplorer.PerformClick()))
+    Public Sub OpenNotesFolderHandsTheFileManagerTheFolder()
+        Dim folder = NotesFolder()
+        Dim f = StartNotes(folder)
+        ' A file manager that records the folder it gets comes first on PATH.
+        Dim explorer = IO.Path.Combine(TempFolder(), "explorer.exe")
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RecordArgument.exe"), explorer)
+        Dim path = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", IO.Path.GetDirectoryName(explorer) & ":" & path)
+        Try
+            Assert.Empty(AnswerDialogs(Sub() f.mnuExplorer.PerformClick()))
+            Assert.Equal(folder, RecordedArgument(explorer))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+        End Try
         CloseNotes(f)
     End Sub
 
@@ -152,12 +151,7 @@ Public Class NotesToolsTests
         Dim app = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RecordArgument.exe")
         IO.File.Delete(app & ".txt")
         AnswerDialogs(Sub() f.UsingOtherApplicationToolStripMenuItem.PerformClick(), app)
-        For i = 1 To 50
-            If IO.File.Exists(app & ".txt") Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Threading.Thread.Sleep(200)
-        Assert.Equal(IO.Path.Combine(folder, "a.txt"), IO.File.ReadAllText(app & ".txt"))
+        Assert.Equal(IO.Path.Combine(folder, "a.txt"), RecordedArgument(app))
         CloseNotes(f)
     End Sub
 

@@ -92,10 +92,13 @@ Public Class NotesWindowsTests
         Dim config = PerpetualNote.My.MyProject.Forms.frmConfig
         config.Show()
         Assert.Equal(f.FolderPathForNotes, config.txtFolderPath.Text)
+        Dim symbol = config.txtFavSym.Text
         config.txtFavSym.Text = "✓"
         config.btnUpdate.PerformClick()
         Dim saved = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
         Assert.Equal("✓", saved.AppSettings.Settings("FavSymbol").Value)
+        saved.AppSettings.Settings("FavSymbol").Value = symbol
+        saved.Save(ConfigurationSaveMode.Modified)
         CloseNotes(f)
     End Sub
 
