@@ -103,6 +103,24 @@ Public Class NotesWindowsTests
     End Sub
 
     <Fact>
+    Public Sub SettingsWithANewFolderRebuildTheIndexAndEndTheProgram()
+        Dim folder = NotesFolder("a.txt", "alpha")
+        Dim f = StartNotes(folder)
+        OpenNote(f, "a.txt")
+        f.box.AppendText(" edited")
+        Dim config = PerpetualNote.My.MyProject.Forms.frmConfig
+        config.Show()
+        f.NewFolderPathChosen = True
+        Assert.Contains("Please restart application.", AnswerDialogs(Sub() config.btnUpdate.PerformClick()).Last())
+        For i = 1 To 100
+            If f.IsDisposed Then Exit For
+            Application.DoEvents()
+        Next
+        Assert.True(f.IsDisposed)
+        Assert.EndsWith(" edited", IO.File.ReadAllText(IO.Path.Combine(folder, "a.txt")))
+    End Sub
+
+    <Fact>
     Public Sub ReplaceChangesTheNote()
         Dim folder = NotesFolder("fox.rtf", RtfNote("red fox, red hen"), "b.txt", "b")
         Dim f = StartNotes(folder)
