@@ -52,10 +52,11 @@ Public Module Helpers
                     Dim answer As String = If(nextAnswer < answers.Length, answers(nextAnswer), Nothing)
                     nextAnswer += 1
                     Dim wanted = If(answer = "{Cancel}", {"Cancel"}, {"OK", "Open", "Save", "Yes"})
-                    If box IsNot Nothing AndAlso answer IsNot Nothing AndAlso answer <> "{Cancel}" Then box.Text = answer
+                    Dim typed = answer IsNot Nothing AndAlso answer <> "{Cancel}"
+                    If box IsNot Nothing AndAlso typed Then box.Text = answer
                     ' Mono's folder dialog: the answer is the folder chosen in its tree.
                     Dim tree = AllControls(f).OfType(Of TreeView).FirstOrDefault()
-                    If tree IsNot Nothing AndAlso answer IsNot Nothing AndAlso answer <> "{Cancel}" Then DirectCast(GetField(tree, "parentDialog"), FolderBrowserDialog).SelectedPath = answer
+                    If tree IsNot Nothing AndAlso typed Then DirectCast(GetField(tree, "parentDialog"), FolderBrowserDialog).SelectedPath = answer
                     Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) wanted.Contains(b.Text.Replace("&", "")))
                     ' The dialog may belong to another thread (a worker's message box): answer it on its own.
                     Dim dialog = f

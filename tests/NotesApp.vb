@@ -43,6 +43,13 @@ Public Module NotesApp
     ''' </summary>
     Public Sub CloseNotes(f As frmMain, Optional viaMenu As Boolean = False)
         If viaMenu Then f.mnuFileExit.PerformClick() Else f.Close()
+        WaitUntilClosed(f)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the message queue until the window is gone, as Mono closes it from there.
+    ''' </summary>
+    Public Sub WaitUntilClosed(f As frmMain)
         For i = 1 To 100
             If f.IsDisposed Then Exit For
             Application.DoEvents()

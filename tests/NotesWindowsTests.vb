@@ -112,10 +112,7 @@ Public Class NotesWindowsTests
         config.Show()
         f.NewFolderPathChosen = True
         Assert.Contains("Please restart application.", AnswerDialogs(Sub() config.btnUpdate.PerformClick()).Last())
-        For i = 1 To 100
-            If f.IsDisposed Then Exit For
-            Application.DoEvents()
-        Next
+        WaitUntilClosed(f)
         Assert.True(f.IsDisposed)
         Assert.EndsWith(" edited", IO.File.ReadAllText(IO.Path.Combine(folder, "a.txt")))
     End Sub
