@@ -54,12 +54,13 @@ Public Class frmDoodl
             ' VB's And evaluates both sides. File.Exists returns False for Nothing, so a missing
             ' or absent path goes on to the dialog instead of failing.
             If Not IsNothing(f) And File.Exists(f) Then
-                pix.Image = Image.FromFile(f)
+                ' Read through memory, so the file stays free to be saved over.
+                pix.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(f)))
                 Return
             End If
 
             If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
-                pix.Image = Image.FromFile(OpenFileDialog1.FileName())
+                pix.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(OpenFileDialog1.FileName())))
                 ToolStripStatusLabel1.Text = OpenFileDialog1.FileName
             End If
 
@@ -343,6 +344,8 @@ Public Class frmDoodl
                 Dim drawBrush As New SolidBrush(myUserColor)
                 ' Text is placed at the mouse-up point, in the capture MouseUp takes of the click.
                 e.Graphics.DrawString(TextToAdd, drawFont, drawBrush, xUp, yUp)
+                drawFont.Dispose()
+                drawBrush.Dispose()
             End If
 
         Catch ex As Exception

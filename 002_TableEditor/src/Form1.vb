@@ -54,7 +54,7 @@ Public Class Form1
             Dim s, rowend As Integer
             s = 0
             ' The result counts \trowd row blocks up to and including the one containing the
-            ' marker, so it is 1-based.
+            ' marker, so it is 1-based. On an exception the message is shown and 0 is returned.
             Do Until pos > 0
                 s = InStr(s + 1, str, "\trowd")
                 rowend = InStr(s, str, "\row")
@@ -63,6 +63,7 @@ Public Class Form1
             Loop
         Catch ex As Exception
             MessageBox.Show(ex.Message, "GetCurRow error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            GetCurRow = 0
         End Try
     End Function
 
@@ -112,6 +113,8 @@ Public Class Form1
             Next
         Catch ex As Exception
             MessageBox.Show(ex.Message, "RtfTableToArray error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Nothing tells the callers that no table was read, so they leave the box as it is.
+            TableArray = Nothing
         End Try
         Return TableArray
     End Function
@@ -257,6 +260,7 @@ Public Class Form1
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
+        If TableData Is Nothing OrElse GetCurCol() = 0 Then Return
         TableData = AddColumnToArray(TableData, GetCurCol(), "i")
         ArrayToRtfTable(TableData, rtb)
         ' The rebuilt cell still holds the marker, so it is stripped from the final RTF.
@@ -267,6 +271,7 @@ Public Class Form1
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
+        If TableData Is Nothing OrElse GetCurCol() = 0 Then Return
         TableData = AddColumnToArray(TableData, GetCurCol() - 1, "i")
         ArrayToRtfTable(TableData, rtb)
         rtb.Rtf = rtb.Rtf.Replace(FindThis, "")
@@ -276,6 +281,7 @@ Public Class Form1
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
+        If TableData Is Nothing OrElse GetCurCol() = 0 Then Return
         TableData = DeleteColumnFromArray(TableData, GetCurCol)
         ' The marker sat in the removed column, so it leaves with it.
         ArrayToRtfTable(TableData, rtb)
@@ -285,6 +291,7 @@ Public Class Form1
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
+        If TableData Is Nothing OrElse GetCurRow() = 0 Then Return
         TableData = AddRowToArray(TableData, GetCurRow(), "i")
         ArrayToRtfTable(TableData, rtb)
         rtb.Rtf = rtb.Rtf.Replace(FindThis, "")
@@ -294,6 +301,7 @@ Public Class Form1
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
+        If TableData Is Nothing OrElse GetCurRow() = 0 Then Return
         TableData = AddRowToArray(TableData, GetCurRow() - 1, "i")
         ArrayToRtfTable(TableData, rtb)
         rtb.Rtf = rtb.Rtf.Replace(FindThis, "")
@@ -303,6 +311,7 @@ Public Class Form1
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
+        If TableData Is Nothing OrElse GetCurRow() = 0 Then Return
         TableData = DeleteRowFromArray(TableData, GetCurRow)
         ' The marker sat in the removed row, so it leaves with it.
         ArrayToRtfTable(TableData, rtb)
@@ -312,6 +321,7 @@ Public Class Form1
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
+        If TableData Is Nothing OrElse GetCurRow() = 0 Then Return
         ' AddRowToArray copies the row above the new index. Passing the 1-based current row
         ' therefore copies the current row just below it.
         TableData = AddRowToArray(TableData, GetCurRow(), "d")
@@ -323,6 +333,7 @@ Public Class Form1
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
+        If TableData Is Nothing OrElse GetCurCol() = 0 Then Return
         ' At the current 0-based index, "d" puts a copy of the current column, and the original
         ' moves right.
         TableData = AddColumnToArray(TableData, GetCurCol() - 1, "d")

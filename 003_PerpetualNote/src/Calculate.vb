@@ -75,7 +75,7 @@ Module Calculate
         infix = infix.Replace(" ", "").Replace("pi", "(355/113)")
 
         ' Padding each symbol with spaces lets Split separate the tokens; doubled spaces give
-        ' empty tokens, which match no branch below and are dropped.
+        ' empty tokens, which are dropped. Any other unknown token is an error.
         infix = infix.Replace("+", " + ")
         infix = infix.Replace("-", " - ")
         infix = infix.Replace("*", " * ")
@@ -115,6 +115,8 @@ Module Calculate
                     output.Add(left)
                 End While
                 If left <> "(" Then Throw New ArgumentException("No matching left parenthesis.")
+            ElseIf token <> "" Then
+                Throw New ArgumentException("Unknown symbol: " & token)
             End If
         Next
         While stack.Count > 0
@@ -165,7 +167,9 @@ Module Calculate
             End If
         Next
 
-        ' An empty stack throws here, and Evaluate turns that into its error text.
+        ' An empty stack throws here, and so do operands left over (as in "4(2)"); Evaluate
+        ' turns that into its error text.
+        If stack.Count > 1 Then Throw New ArgumentException("Missing operator.")
         Return stack.Pop()
     End Function
 End Module

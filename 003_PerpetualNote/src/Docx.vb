@@ -21,6 +21,7 @@ Module Docx
             Dim entry As ZipArchiveEntry = zip.GetEntry("word/document.xml")
             Dim reader As New StreamReader(entry.Open(), System.Text.Encoding.UTF8)
             doc.LoadXml(reader.ReadToEnd)
+            reader.Dispose()
             reader = Nothing
         End Using
 
@@ -76,7 +77,8 @@ Module Docx
                         sb.Append(Bulletstyle)
                     End If
 
-                    For Each nd As XmlNode In paragraph
+                    ' Every run of the paragraph, also those nested in a hyperlink or the like.
+                    For Each nd As XmlNode In paragraph.SelectNodes(".//w:r", nsmgr)
                         For Each node As XmlNode In nd
                             If node.LocalName = "rPr" Then
                                 For Each child As XmlNode In node

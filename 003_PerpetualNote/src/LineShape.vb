@@ -9,12 +9,13 @@ Public Class LineShape
     End Sub
 
     Public Overrides Function HitTest(ByVal pt As Point) As Boolean
-        Dim path As New Drawing2D.GraphicsPath()
-        path.AddLine(StartPoint, EndPoint)
-        ' Widening the pen by 6 adds 3 pixels on each side, so a 2 pixel line accepts clicks up to
-        ' 4 pixels from its centre line. Pen must be set first.
-        Using wideArea As New Pen(Pen.Color, Pen.Width + 6)
-            Return path.IsOutlineVisible(pt, wideArea)
+        Using path As New Drawing2D.GraphicsPath()
+            path.AddLine(StartPoint, EndPoint)
+            ' Widening the pen by 6 adds 3 pixels on each side, so a 2 pixel line accepts clicks up to
+            ' 4 pixels from its centre line. Pen must be set first.
+            Using wideArea As New Pen(Pen.Color, Pen.Width + 6)
+                Return path.IsOutlineVisible(pt, wideArea)
+            End Using
         End Using
     End Function
 

@@ -86,10 +86,10 @@ Public Module SpellCheckModule
         Dim start As Integer
 
         'Check if the position is on delimiter or punctuation
-        If IsDelimiter(rtb, Position) OrElse Char.IsPunctuation(rtb.Text(Position)) Then
+        If IsDelimiter(rtb, Position) OrElse (Position < rtb.TextLength AndAlso Char.IsPunctuation(rtb.Text(Position))) Then
             ' If the user click on the delimiter or punctuation, and the previous character is a delimiter, we do not select the previous word
             ' However, if the user clicked on the punctuation and the previous character is not a delimiter, we selected the previous word
-            If Char.IsPunctuation(rtb.Text(rtb.SelectionStart)) Then
+            If Position < rtb.TextLength AndAlso Char.IsPunctuation(rtb.Text(Position)) Then
                 start = Position
             Else
                 'This function will move to the left until it hits the rtb delimiter

@@ -31,10 +31,12 @@ Public Class TextShape
     End Sub
 
     Public Overrides Function HitTest(ByVal pt As Point) As Boolean
-        Dim size As Size = TextRenderer.MeasureText(Text, New Font("Arial", 16, FontStyle.Bold))
-        ' The hit box is the unrotated text box, whatever Angle holds.
-        Dim rect As New Rectangle(Point.Round(Location), size)   ' simple hit region
-        Return rect.Contains(pt)
+        Using f As New Font("Arial", 16, FontStyle.Bold)
+            Dim size As Size = TextRenderer.MeasureText(Text, f)
+            ' The hit box is the unrotated text box, whatever Angle holds.
+            Dim rect As New Rectangle(Point.Round(Location), size)   ' simple hit region
+            Return rect.Contains(pt)
+        End Using
     End Function
 
     Public Overrides Sub MoveBy(ByVal dx As Integer, ByVal dy As Integer)
@@ -42,8 +44,10 @@ Public Class TextShape
     End Sub
 
     Public Overrides Function Bounds() As RectangleF
-        Dim size As Size = TextRenderer.MeasureText(Text, New Font("Arial", 16, FontStyle.Bold))
-        Return New RectangleF(Location, size)
+        Using f As New Font("Arial", 16, FontStyle.Bold)
+            Dim size As Size = TextRenderer.MeasureText(Text, f)
+            Return New RectangleF(Location, size)
+        End Using
     End Function
 
     Public Overrides Sub Rotate(ByVal angleDegrees As Single)

@@ -198,7 +198,8 @@ Public Class frmBoard
         Me.PerformLayout()
 
         Using writer As New IO.StreamWriter(path, False)
-            For Each ctrl As Control In Me.Controls
+            ' Bottom note first: loading brings each note to the front, so the stacking comes back.
+            For Each ctrl As Control In Me.Controls.Cast(Of Control).Reverse()
                 If TypeOf ctrl Is Panel Then
                     Dim panel = DirectCast(ctrl, Panel)
                     If panel.Controls.Count > 0 AndAlso TypeOf panel.Controls(0) Is RichTextBox Then

@@ -130,7 +130,7 @@ Public Class frmConfig
             ConfigurationManager.RefreshSection("appSettings")
 
             'When fast search is checked (enabled by user), index is created.
-            If UserenabledFastSearch Or frmMain.NewFolderPathChosen And frmMain.gFastSearchEnabled = 1 Then
+            If UserenabledFastSearch Or frmMain.NewFolderPathChosen And chkFastSearch.Checked Then
                 ' And binds tighter than Or in the test above. Checking the box during Load also
                 ' sets UserenabledFastSearch, so this test keeps an unchanged setting from
                 ' rebuilding the index.

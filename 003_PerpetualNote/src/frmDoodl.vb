@@ -82,12 +82,14 @@ Public Class frmDoodl
                         Case "ClosedSketch"
                             shape = New ClosedSketch With {
                                 .Points = s.Points.ToList(),
-                                .Pen = pen
+                                .Pen = pen,
+                                .Angle = s.Angle
                                 }
                         Case "FreehandOpen"
                             shape = New FreehandOpenShape With {
                                 .Points = s.Points.ToList(),
-                                .Pen = pen
+                                .Pen = pen,
+                                .Angle = s.Angle
                                 }
                         Case "Line"
                             ' A Line entry needs at least two points: the start at index 0 and the
@@ -95,7 +97,8 @@ Public Class frmDoodl
                             shape = New LineShape With {
                                 .StartPoint = s.Points(0),
                                 .EndPoint = s.Points(1),
-                                .Pen = pen
+                                .Pen = pen,
+                                .Angle = s.Angle
                                 }
                         Case "Rectangle"
                             shape = New RectangleShape With {
@@ -114,11 +117,12 @@ Public Class frmDoodl
                                 .Location = s.Location,
                                 .Text = s.Text,
                                 .Color = Color.FromArgb(s.PenColor),
-                                .Pen = pen
+                                .Pen = pen,
+                                .Angle = s.Angle
                                 }
                         Case "Image"
                             Using imgStream As New MemoryStream(s.ImageData)
-                                Dim img = Image.FromStream(imgStream)
+                                Dim img = New Bitmap(Image.FromStream(imgStream)) ' a copy: the stream is closed below
                                 shape = New ImageShape With {
                                     .Img = img,
                                     .Rect = s.Rect,
@@ -175,13 +179,16 @@ Public Class frmDoodl
                 Case GetType(ClosedSketch)
                     s.Type = "ClosedSketch"
                     s.Points = DirectCast(SelectedShape, ClosedSketch).Points.ToList()
+                    s.Angle = DirectCast(SelectedShape, ClosedSketch).Angle
                 Case GetType(FreehandOpenShape)
                     s.Type = "FreehandOpen"
                     s.Points = DirectCast(SelectedShape, FreehandOpenShape).Points.ToList()
+                    s.Angle = DirectCast(SelectedShape, FreehandOpenShape).Angle
                 Case GetType(LineShape)
                     Dim l = DirectCast(SelectedShape, LineShape)
                     s.Type = "Line"
                     s.Points = New List(Of PointF) From {l.StartPoint, l.EndPoint}
+                    s.Angle = l.Angle
                 Case GetType(RectangleShape)
                     s.Type = "Rectangle"
                     s.Rect = DirectCast(SelectedShape, RectangleShape).Rect
@@ -193,6 +200,7 @@ Public Class frmDoodl
                     s.Type = "Text"
                     s.Text = text.Text
                     s.Location = text.Location
+                    s.Angle = text.Angle
                     ' Overwrites the pen color set above with the text color; FilePaste and
                     ' FileOpen read it back into TextShape.Color.
                     s.PenColor = text.Color.ToArgb()
@@ -316,6 +324,7 @@ Public Class frmDoodl
                 End Using
                 ' Clear existing shapes and add loaded ones.
                 Shapes.Clear()
+                SelectedShape = Nothing
 
             ' Shapes are rebuilt in file order, which is also their drawing order and, reversed,
             ' their hit-test order.
@@ -351,7 +360,7 @@ Public Class frmDoodl
                         shape = New TextShape With {.Location = s.Location, .Text = s.Text, .Color = Color.FromArgb(s.PenColor), .Pen = pen, .Angle = s.Angle}
                     Case "Image"
                         Using imgStream As New MemoryStream(s.ImageData)
-                            Dim img = Image.FromStream(imgStream)
+                            Dim img = New Bitmap(Image.FromStream(imgStream)) ' a copy: the stream is closed below
                             shape = New ImageShape With {
                                 .Img = img,
                                 .Rect = s.Rect,
@@ -380,8 +389,10 @@ Public Class frmDoodl
                 ' ImageLayout.None keeps the image at its own size; pix_Paint draws it at the
                 ' world origin under the pan and zoom.
                 pix.BackgroundImageLayout = ImageLayout.None
-                ' Clear any drawn shapes so only the image shows
+                ' Clear any drawn shapes so only the image shows; the drawing's path is
+                ' forgotten, so Save asks for a new one.
                 Shapes.Clear()
+                currentFilePath = Nothing
                 pix.Invalidate()
             End If
         Catch ex As Exception
@@ -516,6 +527,9 @@ Public Class frmDoodl
         Dim height As Integer = pix.Height
 
         Dim svgBuilder As New Text.StringBuilder()
+        ' SVG numbers take a dot, whatever the user's locale: the culture is switched while building.
+        Dim userCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
 
         ' SVG Header
         svgBuilder.AppendLine($"<svg xmlns='http://www.w3.org/2000/svg' width='{width}' height='{height}'>")
@@ -598,6 +612,7 @@ Public Class frmDoodl
 
         ' Close SVG tag
         svgBuilder.AppendLine("</svg>")
+        Threading.Thread.CurrentThread.CurrentCulture = userCulture
 
         ' Save to file
         File.WriteAllText(filePath, svgBuilder.ToString())
@@ -732,7 +747,8 @@ Public Class frmDoodl
             Dim dy As Single = worldPos.Y - lastMousePos.Y
             SelectedShape.MoveBy(CInt(dx), CInt(dy))
 
-            lastMousePos = worldPos
+            ' Only the whole units moved are taken off, so slow drags add up.
+            lastMousePos = New PointF(lastMousePos.X + CInt(dx), lastMousePos.Y + CInt(dy))
             pix.Invalidate()
         End If
 
@@ -927,6 +943,7 @@ Public Class frmDoodl
             ' A fresh list is built from the popped snapshot, so later adds and removes on Shapes
             ' never touch a list that came from the stack.
             Shapes = New List(Of DoodleShape)(UndoStack.Pop())
+            SelectedShape = Nothing
             pix.Invalidate()
         End If
     End Sub

@@ -20,9 +20,8 @@ Public Class frmHeadingTree
         ' Prevent flickering during rebuild
         mvw.BeginUpdate()
 
-        ' The extension is compared exactly as written, so ".MD" or ".Org" falls to Case Else and
-        ' empties the tree.
-        Select Case Path.GetExtension(frmMain.CurrentlySelectedFile)
+        ' The extension is compared in lower case, as the right-click jump does.
+        Select Case Path.GetExtension(frmMain.CurrentlySelectedFile).ToLowerInvariant()
             Case ".md"
                 LoadHeadings(frmMain.CurrentlySelectedFile, "#"c)
 
@@ -63,8 +62,8 @@ Public Class frmHeadingTree
                 Dim level As Integer = match.Groups(1).Value.Length
                 Dim title As String = match.Groups(2).Value.Trim()
 
-                ' Create a new TreeNode for the heading
-                Dim node As New TreeNode(title)
+                ' Create a new TreeNode for the heading; its Name keeps the markers, for the jump
+                Dim node As New TreeNode(title) With {.Name = match.Groups(1).Value}
 
                 ' Adjust the stack to the current level
                 While parentStack.Count >= level
@@ -109,7 +108,7 @@ Public Class frmHeadingTree
 
             If headingLevel > 0 Then
                 Dim text As String = trimmedLine.Substring(headingLevel).Trim()
-                Dim node As New TreeNode(text)
+                Dim node As New TreeNode(text) With {.Name = trimmedLine.Substring(0, headingLevel)}
                 ' Array.IndexOf returns the first line with identical text, so a repeated line
                 ' gets the index of its first occurrence.
                 node.Tag = Array.IndexOf(lines, line)    ' This stores the original line index
@@ -175,10 +174,11 @@ Public Class frmHeadingTree
     End Sub
 
     Private Sub HighlightNodeAndChildren(node As TreeNode, searchString As String)
-        ' Case-insensitive substring match. Earlier highlights stay until the tree is rebuilt with
-        ' new nodes.
+        ' Case-insensitive substring match. Highlights of an earlier search are cleared.
         If node.Text.IndexOf(searchString, StringComparison.OrdinalIgnoreCase) >= 0 Then
             node.BackColor = Color.Yellow
+        Else
+            node.BackColor = Color.Empty
         End If
 
         For Each childNode As TreeNode In node.Nodes
@@ -254,10 +254,10 @@ Public Class frmHeadingTree
                 Dim noteExtension As String = Path.GetExtension(frmMain.CurrentlySelectedFile).ToLowerInvariant()
                 ' Determine markdown heading prefix based on the depth of parent nodes
                 Dim headingText As String = clickedNode.Text
-                ' The prefix is rebuilt from tree depth, not from the note's own marker count. A
-                ' heading that skips a level, such as "###" directly under "#", sits at depth 2,
-                ' so the rebuilt "## " will not match it.
-                Dim totalHeadingLevel As Integer = clickedNode.Level + 1
+                ' The prefix is rebuilt from the node's own marker count (its Name), not from
+                ' tree depth: a heading that skips a level, such as "###" directly under "#",
+                ' sits at depth 2 but keeps its "### ".
+                Dim totalHeadingLevel As Integer = clickedNode.Name.Length
                 Dim markdownHeadingPrefix As String
                 Select Case noteExtension
                     Case ".md"
@@ -282,7 +282,7 @@ Public Class frmHeadingTree
                 Dim currnode As TreeNode = clickedNode.PrevVisibleNode
                 While currnode IsNot Nothing
                     If currnode.Text = clickedNode.Text AndAlso
-                        currnode.Level = clickedNode.Level Then
+                        currnode.Name = clickedNode.Name Then
                         headingIndex += 1
                     End If
                     currnode = currnode.PrevVisibleNode
@@ -327,12 +327,16 @@ Public Class frmHeadingTree
 
                     ' Find the heading in note, matching heading and index
                     For i As Integer = 1 To headingIndex
-                        ' A hit counts only at offset 0 or right after a line feed. For a "## A"
-                        ' line, "# A" is found at offset 1 and rejected.
+                        ' A hit counts only at offset 0 or right after a line feed, and only when the
+                        ' line ends there. For a "## A" line, "# A" is found at offset 1 and
+                        ' rejected; so is "## A" in a "## AB" line.
                         matchIndex = mainText.IndexOf(completeMarkdownHeading, startIndex, StringComparison.Ordinal)
-                        ' Only accept matches at the start of a line
-                        While matchIndex > 0 AndAlso mainText.Chars(matchIndex - 1) <> ControlChars.Lf
+                        ' Only accept whole lines
+                        Dim afterIndex As Integer = matchIndex + completeMarkdownHeading.Length
+                        While matchIndex >= 0 AndAlso ((matchIndex > 0 AndAlso mainText.Chars(matchIndex - 1) <> ControlChars.Lf) OrElse
+                            (afterIndex < mainText.Length AndAlso Not vbCrLf.Contains(mainText.Chars(afterIndex))))
                             matchIndex = mainText.IndexOf(completeMarkdownHeading, matchIndex + 1, StringComparison.Ordinal)
+                            afterIndex = matchIndex + completeMarkdownHeading.Length
                         End While
                         If matchIndex = -1 Then Exit For
                         startIndex = matchIndex + completeMarkdownHeading.Length

@@ -377,13 +377,13 @@ Partial Public Class frmMain
             If (aFind.GetUpperBound(0) < 1 And cboAllAny.Text = "All") Then
                 cboAllAny.Text = "Any"
             End If
-            ' Autosave is paused during the search. Finally turns it on for every exit, including
-            ' the early Exit Subs above, whatever its earlier state.
+            ' Autosave is paused during the search. Finally turns it back on for every exit,
+            ' including the early Exit Subs above, unless the note is read-only.
             timSave.Enabled = False
             ToolStripStatusLabel1.Text = "Searching... please wait, press [Esc] to cancel"
             lvFiles.Enabled = False
-            ' The note is read-only while DoEvents runs during the search. Finally always sets it
-            ' back to False, even if it was read-only before.
+            ' The note is read-only while DoEvents runs during the search. Finally gives it back
+            ' its read-only state.
             rtb.ReadOnly = True
             lvFiles.Items.Clear()
             Dim AllAny As String = ""
@@ -506,13 +506,13 @@ Partial Public Class frmMain
                                     End If
                                 End If
                                 Application.DoEvents()
-                                ' Exit For leaves only the file loop. The flag stays set, so each
-                                ' remaining word still checks at most one more file before leaving
-                                ' again.
+                                ' Exit For leaves only the file loop; the word loop below then
+                                ' leaves too.
                                 If gbSearchCancel Then Exit For
                             End If
                         End If
                     Next
+                    If gbSearchCancel Then Exit For
                 Next
             ElseIf (AllAny = "all") Then '""""""""""""""""""""""""""""" ALL  LOOP """""""""""""""""""""""""""""""""""""
                 For Each sFile As String In files
@@ -567,14 +567,14 @@ SearchDone:
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Search error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            timSave.Enabled = True ' turn on the autosave timer...
+            timSave.Enabled = Not mnuReadOnly.Checked ' turn on the autosave timer unless read-only...
             If gbSearchCancel Then
                 ToolStripStatusLabel1.Text = "Searching cancelled."
             Else
                 ToolStripStatusLabel1.Text = "Searching finished."
             End If
             lvFiles.Enabled = True
-            rtb.ReadOnly = False
+            rtb.ReadOnly = mnuReadOnly.Checked
         End Try
     End Sub
 
@@ -665,8 +665,8 @@ SearchDone:
                 End If
                 If (gWordToFind = "") Then Exit Sub
                 ' Searching resumes after the previous match. After a miss gLastFindPos is -1, so
-                ' a 4-letter word restarts at position 3.
-                Dim iStartPos As Integer = gLastFindPos + Len(gWordToFind)
+                ' the search starts again at the top.
+                Dim iStartPos As Integer = If(gLastFindPos = -1, 0, gLastFindPos + Len(gWordToFind))
                 ' A start past the end of the text means no further match, so the position is
                 ' reset to -1.
                 If iStartPos < 0 Or iStartPos > rtb.TextLength Then

@@ -77,6 +77,7 @@ Partial Public Class frmMain
 
             rtb.SelectedRtf = TempRTB.Rtf
             TempRTB.Undo()
+            TempRTB.Dispose()
             rtb.Focus()
             ' This moves the caret back one character from the end of the inserted text.
             rtb.SelectionStart -= 1

@@ -245,7 +245,18 @@ Partial Public Class frmMain
         With rtb
             ' Replaces every style bit at once and resets the colour to black, keeping only family
             ' and size.
-            .SelectionFont = New Font(.SelectionFont, FontStyle.Regular)
+            If .SelectionFont Is Nothing Then
+                ' SelectionFont is Nothing when the selection mixes fonts: each character keeps
+                ' its own family and size.
+                Dim selStart As Integer = .SelectionStart, selLength As Integer = .SelectionLength
+                For i = selStart To selStart + selLength - 1
+                    .Select(i, 1)
+                    If .SelectionFont IsNot Nothing Then .SelectionFont = New Font(.SelectionFont, FontStyle.Regular)
+                Next
+                .Select(selStart, selLength)
+            Else
+                .SelectionFont = New Font(.SelectionFont, FontStyle.Regular)
+            End If
             .SelectionColor = Color.Black
         End With
     End Sub

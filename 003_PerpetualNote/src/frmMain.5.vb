@@ -248,7 +248,7 @@ Partial Public Class frmMain
             If DetectFileType() = 1 Then
                 ' With an empty selection the handler returns before any prompt appears.
                 If rtb.SelectedText.Length = 0 Then Exit Sub
-                Dim myPassPhraseInput As String = InputBox("Enter crypt phrase." & vbCrLf & "If you forget this, you will not be able to decrypt selected text.", "Crypt key", "pwd123")
+                Dim myPassPhraseInput As String = InputBox("Enter crypt phrase." & vbCrLf & "If you forget this, you will not be able to decrypt selected text.", "Crypt key", "")
                 ' InputBox returns an empty string on Cancel, so Cancel and any phrase shorter
                 ' than 3 characters both stop here without changing the text.
                 If myPassPhraseInput.Length < 3 Then Exit Sub
@@ -262,7 +262,7 @@ Partial Public Class frmMain
                 rtb.SelectedText = EncryptString(temp)
             ElseIf DetectFileType() = 2 Then
                 If box.SelectedText.Length = 0 Then Exit Sub
-                Dim myPassPhraseInput As String = InputBox("Enter crypt phrase." & vbCrLf & "If you forget this, you will not be able to decrypt selected text.", "Crypt key", "pwd123")
+                Dim myPassPhraseInput As String = InputBox("Enter crypt phrase." & vbCrLf & "If you forget this, you will not be able to decrypt selected text.", "Crypt key", "")
                 If myPassPhraseInput.Length < 3 Then Exit Sub
                 MyPassPhrase = myPassPhraseInput
                 Dim temp As String = box.SelectedText

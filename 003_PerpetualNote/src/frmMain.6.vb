@@ -358,6 +358,8 @@ Partial Public Class frmMain
             ' If the Archive folder already has a file with this name, MoveFile throws and the
             ' error message is shown.
             My.Computer.FileSystem.MoveFile(FolderPathForNotes & "\" & currentfilename, archiveFolder & "\" & currentfilename)
+            ' removes from the search database, as delete does
+            UpdateIndexDB(DBfilepath, currentfilename, 1)
             RefreshRTB()
         Catch ex As Exception
             MessageBox.Show("Cannot archive note.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -374,9 +376,10 @@ Partial Public Class frmMain
             lvFiles.Items.RemoveAt(selitemIndex)
             ' The note goes to the Recycle Bin and can be restored from there. Only error dialogs
             ' are shown during the delete.
-            FileIO.FileSystem.DeleteFile(CurrentlySelectedFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            ' The file deleted is the one the prompt names, as archive moves it.
+            FileIO.FileSystem.DeleteFile(FolderPathForNotes & "\" & currentfilename, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
             ' removes from the search database
-            UpdateIndexDB(DBfilepath, Path.GetFileName(CurrentlySelectedFile), 1)
+            UpdateIndexDB(DBfilepath, currentfilename, 1)
             RefreshRTB()
         Catch ex As Exception
             MessageBox.Show("Cannot delete note.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -410,8 +413,9 @@ Partial Public Class frmMain
             ' The renamed file always goes in FolderPathForNotes, whatever folder the source file
             ' is in.
             fullNewFileName = FolderPathForNotes & "\" & newFile
-            ' These resets come before Rename. If Rename throws, the editors stay empty and no
-            ' note is selected.
+            ' Pending edits are saved first, as when switching notes. These resets come before
+            ' Rename. If Rename throws, the editors stay empty and no note is selected.
+            If gAutoSaveEndabled And gContentChanged Then SaveCurrentFile(CurrentlySelectedFile)
             CurrentlySelectedFile = Nothing 'Avoid delay since rename stuff shouldn't be available for a non-existent file
             rtb.Clear()
             ZoomRTB()
@@ -441,7 +445,7 @@ Partial Public Class frmMain
             Dim searchtext As String = rtb.SelectedText
             ' An empty selection opens no browser.
             If searchtext.Length < 1 Then Exit Sub
-            Diagnostics.Process.Start(ConfigurationManager.AppSettings("WebSearchFormationText") & rtb.SelectedText)
+            Diagnostics.Process.Start(ConfigurationManager.AppSettings("WebSearchFormationText") & Uri.EscapeDataString(rtb.SelectedText))
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error web search", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -100,8 +100,8 @@ Partial Public Class frmMain
                     ' Outdent: remove one tab or up to 4 spaces at the beginning of the line
                     If lineStart < box.TextLength AndAlso box.Text(lineStart) = vbTab Then
                         box.Text = box.Text.Remove(lineStart, 1)
-                        ' The caret moves back with the removed tab, and never below 0.
-                        box.SelectionStart = Math.Max(0, selectionStart - 1)
+                        ' The caret moves back with the removed tab, and never before the line start.
+                        box.SelectionStart = Math.Max(lineStart, selectionStart - 1)
                     Else
                         Dim spacesToRemove As Integer = 0
                         ' Outdent removes either one leading tab or up to 4 leading spaces, never
@@ -126,6 +126,8 @@ Partial Public Class frmMain
             Else
                 ' Multiline handling (textbox selection)
                 Dim selectionEnd As Integer = selectionStart + selectionLength
+                ' A selection of whole lines ends after a line feed; the next line is not part of it.
+                If box.Text(selectionEnd - 1) = vbLf Then selectionEnd -= 1
 
                 Dim lineStart As Integer = selectionStart
                 While lineStart > 0 AndAlso box.Text(lineStart - 1) <> vbLf

@@ -7,13 +7,16 @@ Public Class frmReplace
             ' An empty find string is rejected here because String.Replace throws on an empty
             ' search value.
             If Len(strFind) < 1 Then MessageBox.Show("Find word must be 1 character or more.", "Too short", MessageBoxButtons.OK, MessageBoxIcon.Warning) : Exit Sub
-            If chkSelectionOnly.Checked Then
-                ' The replacement runs on the RTF source string rather than the visible text.
-                ' Matching is ordinal and case-sensitive.
-                frmMain.rtb.SelectedRtf = frmMain.rtb.SelectedRtf.Replace(strFind, strReplace)
-            Else
-                frmMain.rtb.Rtf = frmMain.rtb.Rtf.Replace(strFind, strReplace)
-            End If
+            ' The replacement runs on the visible text, match by match, so the RTF markup and
+            ' each match's formatting stay. Matching is case-sensitive.
+            Dim rangeEnd As Integer = If(chkSelectionOnly.Checked, frmMain.rtb.SelectionStart + frmMain.rtb.SelectionLength, frmMain.rtb.TextLength)
+            Dim pos As Integer = frmMain.rtb.Find(strFind, If(chkSelectionOnly.Checked, frmMain.rtb.SelectionStart, 0), rangeEnd, RichTextBoxFinds.MatchCase)
+            While pos >= 0
+                frmMain.rtb.Select(pos, strFind.Length)
+                frmMain.rtb.SelectedText = strReplace
+                rangeEnd += strReplace.Length - strFind.Length
+                pos = If(pos + strReplace.Length < rangeEnd, frmMain.rtb.Find(strFind, pos + strReplace.Length, rangeEnd, RichTextBoxFinds.MatchCase), -1)
+            End While
             ' Mono raises no TextChanged for a new Rtf, so the note is marked as changed here.
             frmMain.gContentChanged = True
             ' The dialog closes after a replace or an error, so each replace needs a fresh open.

@@ -60,7 +60,7 @@ Public Class frmTableEdit
 
     ''' <summary>
     ''' Returns the 1-based row holding the marker by walking \trowd blocks from the top until one
-    ''' contains it. After an error, the number of rows scanned so far is returned.
+    ''' contains it. After an error, 0 is returned.
     ''' </summary>
     Private Function GetCurRow() As Integer
         ' Get current row by searching from start
@@ -91,6 +91,7 @@ Public Class frmTableEdit
             Loop
         Catch ex As Exception
             MessageBox.Show(ex.Message, "GetCurRow error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cur_row = 0
         End Try
         Return cur_row
     End Function
@@ -148,7 +149,7 @@ Public Class frmTableEdit
 
             ' Splitting leaves one piece after the last |, hence the -1 below. Example: 3 rows of
             ' 4 cells give 12 bars, 13 pieces, cols = 12 / 3 = 4. With no table lines rows is 0,
-            ' the conversion fails and the initial 1 x 1 array is returned.
+            ' the conversion fails and Nothing is returned.
             array_content = rtf_row.Split("|")
             ' count cols
             cols = (array_content.Length - 1) / rows
@@ -163,6 +164,8 @@ Public Class frmTableEdit
             Next i
         Catch ex As Exception
             MessageBox.Show(ex.Message, "RtfTableToArray error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Nothing tells the callers that no table was read, so they leave the box as it is.
+            target_array = Nothing
         End Try
         Return target_array
     End Function
@@ -355,6 +358,7 @@ Public Class frmTableEdit
         ' set the find thing to avoid error
         rtb.SelectedText = InsertThis
         rtb_array = RtfTableToArray()
+        If rtb_array Is Nothing OrElse GetCurCol() = 0 Then Exit Sub
         rtb_array = AddColumnToArray(rtb_array, GetCurCol, "i")
         ArrayToRtfTable(rtb_array, rtb)
         ' The cell text carried into the rebuilt RTF still holds the marker; this removes it.
@@ -366,6 +370,7 @@ Public Class frmTableEdit
         ' set the find thing to avoid error
         rtb.SelectedText = InsertThis
         rtb_array = RtfTableToArray()
+        If rtb_array Is Nothing OrElse GetCurCol() = 0 Then Exit Sub
         ' GetCurCol - 1 is the current column's 0-based index, so the new column takes its place
         ' and the current one moves right.
         rtb_array = AddColumnToArray(rtb_array, GetCurCol - 1, "i")
@@ -378,6 +383,7 @@ Public Class frmTableEdit
         ' set the find thing to get on with it
         rtb.SelectedText = InsertThis
         rtb_array = RtfTableToArray()
+        If rtb_array Is Nothing OrElse GetCurCol() = 0 Then Exit Sub
         rtb_array = DeleteColumnFromArray(rtb_array, GetCurCol)
         ArrayToRtfTable(rtb_array, rtb)
         ' Do not strip out find thing as we are deleting (breaks things)
@@ -388,6 +394,7 @@ Public Class frmTableEdit
         ' set the find thing to avoid error
         rtb.SelectedText = InsertThis
         rtb_array = RtfTableToArray()
+        If rtb_array Is Nothing OrElse GetCurRow() = 0 Then Exit Sub
         ' GetCurRow is 1-based, so used as a 0-based index it puts the new row directly under the
         ' current one.
         rtb_array = AddRowToArray(rtb_array, GetCurRow, "i")
@@ -400,6 +407,7 @@ Public Class frmTableEdit
         ' set the find thing to avoid error
         rtb.SelectedText = InsertThis
         rtb_array = RtfTableToArray()
+        If rtb_array Is Nothing OrElse GetCurRow() = 0 Then Exit Sub
         rtb_array = AddRowToArray(rtb_array, GetCurRow - 1, "i")
         ArrayToRtfTable(rtb_array, rtb)
         rtb.Rtf = rtb.Rtf.Replace(FindThis, "")
@@ -410,6 +418,7 @@ Public Class frmTableEdit
         ' set the find thing to get on with it
         rtb.SelectedText = InsertThis
         rtb_array = RtfTableToArray()
+        If rtb_array Is Nothing OrElse GetCurRow() = 0 Then Exit Sub
         rtb_array = DeleteRowFromArray(rtb_array, GetCurRow())
         ArrayToRtfTable(rtb_array, rtb)
         ' Do not strip out find thing - causes problems because it matches earlier Replace string
@@ -420,6 +429,7 @@ Public Class frmTableEdit
         ' set the find thing to avoid error
         rtb.SelectedText = InsertThis
         rtb_array = RtfTableToArray()
+        If rtb_array Is Nothing OrElse GetCurRow() = 0 Then Exit Sub
         rtb_array = AddRowToArray(rtb_array, GetCurRow, "d")
         ArrayToRtfTable(rtb_array, rtb)
         rtb.Rtf = rtb.Rtf.Replace(FindThis, "")
@@ -430,6 +440,7 @@ Public Class frmTableEdit
         ' set the find thing to avoid error
         rtb.SelectedText = InsertThis
         rtb_array = RtfTableToArray()
+        If rtb_array Is Nothing OrElse GetCurCol() = 0 Then Exit Sub
         rtb_array = AddColumnToArray(rtb_array, GetCurCol - 1, "d")
         ArrayToRtfTable(rtb_array, rtb)
         rtb.Rtf = rtb.Rtf.Replace(FindThis, "")

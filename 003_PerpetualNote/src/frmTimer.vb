@@ -3,6 +3,10 @@ Imports System.Threading.Thread
 
 Public Class frmTimer
     Dim watch As New Stopwatch
+    ''' <summary>
+    ''' The count seen by the previous tick, so an alarm second that no tick sampled still fires.
+    ''' </summary>
+    Dim lastTimer As Integer
 
     Private Sub btnQuit_Click(sender As Object, e As EventArgs) Handles btnQuit.Click
         Me.Close()
@@ -28,7 +32,10 @@ Public Class frmTimer
         ' Hours excludes whole days, so beyond 24 hours this count starts again from 0.
         Dim timer = (watch.Elapsed.Hours * 3600) + (watch.Elapsed.Minutes * 60) + watch.Elapsed.Seconds
 
-        If alarm > 0 And (timer = alarm) Then
+        ' The alarm fires on the tick that reaches or passes it, once.
+        Dim previous = lastTimer
+        lastTimer = timer
+        If alarm > 0 And previous < alarm And timer >= alarm Then
             My.Computer.Audio.Play(AppDomain.CurrentDomain.BaseDirectory & "\PNbell.wav")
             MessageBox.Show(txtReminder.Text, "PN Reminder", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If

@@ -82,8 +82,9 @@ Public Class Form1
 
         ' Delete the folder and its contents if it exists
         If Directory.Exists(outputFolder) Then
-            ' Removes everything in the folder, not only files from earlier runs. This must run
-            ' before ProcessBacklinks, which writes into the same folder.
+            ' Removes everything in the folder, not only files from earlier runs; Button1_Click
+            ' asks first when it holds anything. This must run before ProcessBacklinks, which
+            ' writes into the same folder.
             Directory.Delete(outputFolder, recursive:=True)
         End If
 
@@ -91,8 +92,8 @@ Public Class Form1
         Directory.CreateDirectory(outputFolder)
 
         ' Log lines without exactly one "|" are skipped. That includes titles that themselves
-        ' contain "|".
-        For Each line As String In File.ReadLines(inputFilePath)
+        ' contain "|". The file is read whole first, so the error lines below can be appended to it.
+        For Each line As String In File.ReadAllLines(inputFilePath)
             ' Lets the form repaint, since this loop runs on the UI thread.
             Application.DoEvents()
             Try
@@ -187,6 +188,11 @@ Public Class Form1
         If Not File.Exists(dbPath) Then
             ' The second argument is the caption, so the missing path shows in the title bar.
             MessageBox.Show("Index file not found.", dbPath)
+            Return
+        End If
+
+        If Directory.Exists(outputFolder) AndAlso Directory.EnumerateFileSystemEntries(outputFolder).Any() AndAlso
+            MessageBox.Show($"Everything in {outputFolder} will be deleted.", "Tag folder", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> DialogResult.OK Then
             Return
         End If
 

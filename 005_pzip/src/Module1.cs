@@ -90,6 +90,8 @@ namespace pzip
                 while (i < files.Length)
                 {
                     string file = files[i];
+                    // The copy keeps the source's attributes; a read-only file cannot be deleted.
+                    File.SetAttributes(file, FileAttributes.Normal);
                     File.Delete(file);
                     i = checked(i + 1);
                 }

@@ -95,14 +95,14 @@ Public Class Form1
             AddToFile($"An error occurred: {ex.Message}")
         End Try
 
-        ' Create the output directory if it doesn't exist
+        ' Button1_Click has asked before a folder holding anything is emptied here.
         If Directory.Exists(outputFolder) Then Directory.Delete(outputFolder, True)
         ' Tag files are opened for appending, so without the delete above a rerun would repeat
         ' every entry.
         Directory.CreateDirectory(outputFolder)
 
-        ' Read the content of the file line by line
-        For Each line As String In File.ReadLines(inputFilePath)
+        ' The file is read whole first, so the error lines below can be appended to it.
+        For Each line As String In File.ReadAllLines(inputFilePath)
             ' This loop runs on the UI thread, and DoEvents lets the form repaint while it works.
             Application.DoEvents()
             Try
@@ -316,6 +316,11 @@ Public Class Form1
         If Not File.Exists(dbPath) Then
             ' The second argument is the caption, so the path shows as the window title.
             MessageBox.Show("Index file not found.", dbPath)
+            Exit Sub
+        End If
+
+        If Directory.Exists(outputFolder) AndAlso Directory.EnumerateFileSystemEntries(outputFolder).Any() AndAlso
+            MessageBox.Show($"Everything in {outputFolder} will be deleted.", "Tag folder", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> DialogResult.OK Then
             Exit Sub
         End If
 
