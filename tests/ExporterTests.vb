@@ -25,6 +25,16 @@ Public Class ExporterTests
         f.txtTagFolder.Text = IO.Path.Combine(TempFolder(), "out")
         Assert.ThrowsAny(Of Exception)(Sub() Invoke(f, "Button1_Click", f.Button1, EventArgs.Empty))
         Assert.Contains("An error occurred", IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PN_Obsidian.txt")))
+        ' A tag folder holding anything is emptied only when the user agrees; a tag that cannot be a file name is logged and the run goes on.
+        f.txtDB.Text = MakeIndex("Alpha.rtf", "Alpha" & vbLf & "[work] [a/b]" & vbLf & "x")
+        Dim mine = IO.Path.Combine(f.txtTagFolder.Text, "mine.txt")
+        IO.File.WriteAllText(mine, "keep")
+        Assert.Contains("will be deleted", AnswerDialogs(Sub() f.Button1.PerformClick(), "{Cancel}").Single())
+        Assert.True(IO.File.Exists(mine))
+        AnswerDialogs(Sub() f.Button1.PerformClick())
+        Assert.False(IO.File.Exists(mine))
+        Assert.Equal({"[[Alpha.rtf]]"}, IO.File.ReadAllLines(IO.Path.Combine(f.txtTagFolder.Text, "work.md")))
+        Assert.Contains("Error processing line: Alpha.rtf|[work] [a/b]", IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PN_Obsidian.txt")))
         f.Close()
     End Sub
 
@@ -74,6 +84,13 @@ Public Class ExporterTests
         Assert.Empty(AnswerDialogs(Sub() Invoke(f, "Button1_Click", f.Button1, EventArgs.Empty)))
         Assert.Equal({"[[Alpha.rtf]]", "[[Beta.txt]]"}, IO.File.ReadAllLines(IO.Path.Combine(outDir, "work.md")))
         Assert.Equal("Run", f.Button1.Text)
+        ' The folder of that run is emptied again only when the user agrees; a tag that cannot be a file name is logged.
+        f.txtDB.Text = MakeIndex("Alpha.rtf", "Alpha" & vbLf & "[home] [a/b]" & vbLf & "x")
+        Assert.Contains("will be deleted", AnswerDialogs(Sub() Invoke(f, "Button1_Click", f.Button1, EventArgs.Empty), "{Cancel}").Single())
+        Assert.True(IO.File.Exists(IO.Path.Combine(outDir, "work.md")))
+        AnswerDialogs(Sub() Invoke(f, "Button1_Click", f.Button1, EventArgs.Empty))
+        Assert.Equal({"home.md"}, IO.Directory.GetFiles(outDir).Select(Function(p) IO.Path.GetFileName(p)))
+        Assert.Contains("Error processing line: Alpha.rtf|[home] [a/b]", IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PN_Graph.txt")))
         f.Close()
     End Sub
 End Class

@@ -50,7 +50,8 @@ Public Class NotesEditingTests
     Public Sub CalculatorPutsTheResultAfterTheSelection()
         Dim f = StartNotes(NotesFolder())
         f.mnuNewPTN.PerformClick()
-        For Each c In {New With {.Text = "2+3*4", .Result = "2+3*4 = 14"}, New With {.Text = "3 apples and 4.5 kg", .Result = "3 apples and 4.5 kg = 7.5"}, New With {.Text = "(2+3", .Result = "(2+3 = !! Error in evaluating"}}
+        For Each c In {New With {.Text = "2+3*4", .Result = "2+3*4 = 14"}, New With {.Text = "3 apples and 4.5 kg", .Result = "3 apples and 4.5 kg = 7.5"}, New With {.Text = "(2+3", .Result = "(2+3 = !! Error in evaluating"},
+                       New With {.Text = "√(9)", .Result = "√(9) = !! Error in evaluating"}, New With {.Text = "4(2)", .Result = "4(2) = !! Error in evaluating"}}
             f.box.Text = c.Text
             f.box.SelectAll()
             f.mnuCalc.PerformClick()
@@ -61,10 +62,31 @@ Public Class NotesEditingTests
     End Sub
 
     <Fact>
+    Public Sub TabIndentsAndOutdentsTheSelectedLines()
+        Dim f = StartNotes(NotesFolder())
+        f.mnuNewPTN.PerformClick()
+        f.box.Text = "one" & vbCrLf & vbTab & "two" & vbCrLf & "three"
+        ' The selection of the first line ends at the start of the second, which stays as it is.
+        f.box.Select(0, 5)
+        Invoke(f, "box_KeyDown", f.box, New KeyEventArgs(Keys.Tab))
+        Assert.Equal(vbTab & "one" & vbCrLf & vbTab & "two" & vbCrLf & "three", f.box.Text)
+        ' Shift+Tab takes the tab off the caret's line.
+        f.box.Select(7, 0)
+        Invoke(f, "box_KeyDown", f.box, New KeyEventArgs(Keys.Tab Or Keys.Shift))
+        Assert.Equal(vbTab & "one" & vbCrLf & "two" & vbCrLf & "three", f.box.Text)
+        f.box.Clear()
+        CloseNotes(f)
+    End Sub
+
+    <Fact>
     Public Sub EncryptAndDecryptTheSelection()
         Dim f = StartNotes(NotesFolder())
         f.mnuNewPTN.PerformClick()
         f.box.Text = "my secret"
+        ' The prompt offers no phrase of its own: confirming it as it is changes nothing.
+        f.box.SelectAll()
+        AnswerDialogs(Sub() f.mnuEncrypt.PerformClick())
+        Assert.Equal("my secret", f.box.Text)
         f.box.SelectAll()
         AnswerDialogs(Sub() f.mnuEncrypt.PerformClick(), "phrase")
         Dim cipher = f.box.Text

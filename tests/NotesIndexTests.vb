@@ -67,7 +67,10 @@ Public Class NotesIndexTests
         f.box.AppendText("kiwi")
         f.mnuFileSave.PerformClick()
         Assert.EndsWith("kiwi", Rows(f)("Beta.txt"))
+        ' Unsaved edits are saved before the rename.
+        f.box.AppendText(" fig")
         AnswerDialogs(Sub() f.mnuRenameNote.PerformClick(), "Delta", "OK")
+        Assert.EndsWith("kiwi fig", IO.File.ReadAllText(IO.Path.Combine(folder, "Delta.txt")))
         Assert.True(Rows(f).ContainsKey("Delta.txt"))
         Assert.False(Rows(f).ContainsKey("Beta.txt"))
         OpenNote(f, "Delta.txt")

@@ -27,6 +27,14 @@ Public Class NotesToolsTests
         f.mnuFormatBold.PerformClick()
         f.rtb.Select(5, 1)
         Assert.False(f.rtb.SelectionFont.Bold)
+        ' Regular on mixed fonts: every style goes, each font stays.
+        f.rtb.Select(0, 3)
+        f.rtb.SelectionFont = New Font("DejaVu Serif", 14, FontStyle.Italic)
+        f.rtb.Select(0, 7)
+        f.mnuFormatRegular.PerformClick()
+        f.rtb.Select(1, 1)
+        Assert.Equal(FontStyle.Regular, f.rtb.SelectionFont.Style)
+        Assert.Equal("DejaVu Serif", f.rtb.SelectionFont.Name)
         f.rtb.Clear()
         CloseNotes(f)
     End Sub
@@ -56,6 +64,11 @@ Public Class NotesToolsTests
         Assert.Empty(AnswerDialogs(Sub() Invoke(f, "rtb_KeyDown", f.rtb, New KeyEventArgs(Keys.F7 Or Keys.Shift))))
         Assert.Equal({"house"}, menu.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
         menu.Close()
+        ' The caret after the last character reads the word before it.
+        f.rtb.Select(5, 0)
+        Assert.Empty(AnswerDialogs(Sub() Invoke(f, "rtb_KeyDown", f.rtb, New KeyEventArgs(Keys.F7 Or Keys.Shift))))
+        Assert.Equal({"house"}, menu.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+        menu.Close()
         f.rtb.Select(0, 5)
         menu.Items(0).PerformClick()
         Assert.Equal("house", f.rtb.Text.Trim())
@@ -73,7 +86,7 @@ Public Class NotesToolsTests
 
     <Fact>
     Public Sub IndexRowsFollowDeleteAndStayOutsideTheNotesFolder()
-        Dim folder = NotesFolder("a.txt", "alpha", "b.txt", "beta")
+        Dim folder = NotesFolder("a.txt", "alpha", "b.txt", "beta", "d.txt", "delta")
         Dim f = StartNotes(folder)
         AnswerDialogs(Sub() f.mnuBuildIndex.PerformClick(), "Yes")
         OpenNote(f, "a.txt")
@@ -81,6 +94,10 @@ Public Class NotesToolsTests
         AnswerDialogs(Sub() f.mnuDeleteNote.PerformClick(), "Yes")
         Assert.False(IO.File.Exists(IO.Path.Combine(folder, "a.txt")))
         Assert.DoesNotContain("a.txt", DirectCast(Invoke(f, "FindNotesIndexDb", "1=1"), List(Of String)))
+        ' With no note open, the note the prompt names is the one deleted.
+        f.lvFiles.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "d.txt").Focused = True
+        Assert.Contains("d.txt", AnswerDialogs(Sub() f.mnuDeleteNote.PerformClick(), "Yes").Single())
+        Assert.False(IO.File.Exists(IO.Path.Combine(folder, "d.txt")))
         ' A note of another folder leaves the index as it is.
         Dim other = TempFolder()
         IO.File.WriteAllText(IO.Path.Combine(other, "c.txt"), "gamma")
@@ -160,13 +177,14 @@ Public Class NotesToolsTests
         Dim docx = IO.Path.Combine(TempFolder(), "letter.docx")
         Using z = ZipFile.Open(docx, ZipArchiveMode.Create)
             Using w As New IO.StreamWriter(z.CreateEntry("word/document.xml").Open())
-                w.Write("<w:document xmlns:w=""http://schemas.openxmlformats.org/wordprocessingml/2006/main""><w:body><w:p><w:r><w:t>Dear reader C:\temp {x} Café</w:t></w:r></w:p></w:body></w:document>")
+                w.Write("<w:document xmlns:w=""http://schemas.openxmlformats.org/wordprocessingml/2006/main""><w:body><w:p><w:r><w:t>Dear reader C:\temp {x} Café</w:t></w:r></w:p><w:p><w:hyperlink><w:r><w:t>linked words</w:t></w:r></w:hyperlink></w:p></w:body></w:document>")
             End Using
         End Using
         Dim folder = NotesFolder("page.rtf", RtfNote("Page title", "body text"))
         Dim f = StartNotes(folder)
         AnswerDialogs(Sub() f.mnuImportDocx.PerformClick(), "Yes", docx)
         Assert.Contains("Dear reader C:\temp {x} Café", f.rtb.Text)
+        Assert.Contains("linked words", f.rtb.Text)
         Assert.Null(f.CurrentlySelectedFile)
         f.rtb.Clear()
         OpenNote(f, "page.rtf")

@@ -32,6 +32,14 @@ Public Class NotesWindowsTests
         SetField(d, "currentFilePath", again)
         Invoke(d, "FileSave")
         Assert.Equal(IO.File.ReadAllText(file), IO.File.ReadAllText(again))
+        ' SVG numbers take a dot whatever the locale.
+        shapes.Add(New FreehandOpenShape With {.Points = New List(Of PointF) From {New PointF(1.5, 2.5), New PointF(3.5, 4.5)}, .Pen = Pens.Black})
+        Dim svg = IO.Path.Combine(TempFolder(), "drawing.svg")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        AnswerDialogs(Sub() d.ToolStripExportSVG.PerformClick(), svg)
+        Threading.Thread.CurrentThread.CurrentCulture = culture
+        Assert.Contains("M 1.5 2.5 L 3.5 4.5", IO.File.ReadAllText(svg))
         d.ToolStripUndo.PerformClick()
         d.ToolStripAbout.PerformClick()
         Application.DoEvents()
@@ -56,13 +64,18 @@ Public Class NotesWindowsTests
 
     <Fact>
     Public Sub HeadingTreeShowsTheNotesHeadings()
-        Dim f = StartNotes(NotesFolder("plan.md", "# Top" & vbCrLf & "text" & vbCrLf & "## Sub one" & vbCrLf & "## Sub two" & vbCrLf & "# Second"))
+        Dim f = StartNotes(NotesFolder("plan.md", "# Top" & vbCrLf & "text" & vbCrLf & "## Sub one" & vbCrLf & "## Sub" & vbCrLf & "# Second" & vbCrLf & "### Deep"))
         OpenNote(f, "plan.md")
         Dim tree = PerpetualNote.My.MyProject.Forms.frmHeadingTree
         tree.Show()
         tree.PopulateHeadingTree()
         Assert.Equal({"Top", "Second"}, tree.mvw.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-        Assert.Equal({"Sub one", "Sub two"}, tree.mvw.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Equal({"Sub one", "Sub"}, tree.mvw.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        ' Right-click jumps to the heading's own line: "## Sub" is not "## Sub one", and "### Deep" keeps its markers under "# Second".
+        For Each n In {tree.mvw.Nodes(0).Nodes(1), tree.mvw.Nodes(1).Nodes(0)}
+            Assert.Empty(AnswerDialogs(Sub() Invoke(tree, "mvw_MouseDown", tree.mvw, New MouseEventArgs(MouseButtons.Right, 1, n.Bounds.X + 2, n.Bounds.Y + 2, 0))))
+            Assert.Matches("^#+ " & n.Text & "([\r\n]|$)", f.box.Text.Substring(f.box.SelectionStart))
+        Next
         Assert.Contains("copied", AnswerDialogs(Sub() tree.mnuCopyTree.PerformClick()).Single())
         Assert.Contains(vbTab & "Sub one", Clipboard.GetText())
         tree.Close()
@@ -128,8 +141,15 @@ Public Class NotesWindowsTests
         r.txtReplace.Text = "blue"
         r.btnReplace.PerformClick()
         Assert.Equal("blue fox, blue hen", f.rtb.Text.TrimEnd())
+        ' Only the text is matched, never the RTF markup ("\f0", "\fonttbl").
+        r = PerpetualNote.My.MyProject.Forms.frmReplace
+        r.Show()
+        r.txtFind.Text = "f"
+        r.txtReplace.Text = "ph"
+        r.btnReplace.PerformClick()
+        Assert.Equal("blue phox, blue hen", f.rtb.Text.TrimEnd())
         OpenNote(f, "b.txt")
-        Assert.Contains("blue fox, blue hen", IO.File.ReadAllText(IO.Path.Combine(folder, "fox.rtf")))
+        Assert.Contains("blue phox, blue hen", IO.File.ReadAllText(IO.Path.Combine(folder, "fox.rtf")))
         CloseNotes(f)
     End Sub
 
@@ -150,6 +170,12 @@ Public Class NotesWindowsTests
         t.btnReset.PerformClick()
         Invoke(t, "Timer1_Tick", t.Timer1, EventArgs.Empty)
         Assert.Equal("00:00:00", t.lblTime.Text)
+        ' A late tick that passes the alarm second still fires it, once.
+        t.btnStart.PerformClick()
+        Threading.Thread.Sleep(2100)
+        Assert.Contains("tea is ready", AnswerDialogs(Sub() Invoke(t, "Timer1_Tick", t.Timer1, EventArgs.Empty)).Single())
+        Assert.Empty(AnswerDialogs(Sub() Invoke(t, "Timer1_Tick", t.Timer1, EventArgs.Empty)))
+        t.btnReset.PerformClick()
         t.Close()
     End Sub
 End Class

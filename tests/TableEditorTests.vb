@@ -72,7 +72,14 @@ Public Class TableEditorTests
         Assert.Equal("A1,A2;,;B1,B2;C1,C2", Cells(Invoke(f, "AddRowToArray", Grid(3, 2), 2 - 1, "i")))
         Assert.Equal("A1,A2;B1,B2;B1,B2;C1,C2", Cells(Invoke(f, "AddRowToArray", Grid(3, 2), 2, "d")))
         Assert.Equal("A1,A2;C1,C2", Cells(Invoke(f, "DeleteRowFromArray", Grid(3, 2), 2)))
-        f.Close()
+        ' With no table in the box, a row job shows its error and leaves the text there.
+        For Each target In {New With {.Box = f.rtb, .Delete = f.tlbDeleteRow}, New With {.Box = PerpetualNote.My.MyProject.Forms.frmTableEdit.rtb, .Delete = PerpetualNote.My.MyProject.Forms.frmTableEdit.tlbDeleteRow}}
+            target.Box.FindForm().Show()
+            target.Box.Text = "keep me"
+            Assert.Contains("RtfTableToArray error", AnswerDialogs(Sub() target.Delete.PerformClick()).Single())
+            Assert.Contains("keep me", target.Box.Text)
+            target.Box.FindForm().Close()
+        Next
     End Sub
 
     <Fact>

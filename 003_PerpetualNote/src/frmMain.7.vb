@@ -83,7 +83,8 @@ Partial Public Class frmMain
             e.SuppressKeyPress = True
 
             Dim selectionStart As Integer = box.SelectionStart
-            Dim selectionLength As Integer = box.SelectionLength
+            ' The selected text's length: Mono's SelectionLength overcounts a selection that holds line breaks.
+            Dim selectionLength As Integer = box.SelectedText.Length
 
             ' With no selection, indent inserts a tab at the caret, while outdent always works on
             ' the start of the caret's line.
