@@ -40,6 +40,14 @@ Public Class NotesWindowsTests
         AnswerDialogs(Sub() d.ToolStripExportSVG.PerformClick(), svg)
         Threading.Thread.CurrentThread.CurrentCulture = culture
         Assert.Contains("M 1.5 2.5 L 3.5 4.5", IO.File.ReadAllText(svg))
+        ' An image opened after a drawing leaves Save no drawing path to write over.
+        Dim png = IO.Path.Combine(TempFolder(), "back.png")
+        Using b As New Bitmap(4, 4)
+            b.Save(png)
+        End Using
+        Invoke(d, "FileOpen", again)
+        Invoke(d, "FileOpen", png)
+        Assert.Null(GetField(d, "currentFilePath"))
         d.ToolStripUndo.PerformClick()
         d.ToolStripAbout.PerformClick()
         Application.DoEvents()

@@ -252,7 +252,7 @@ Public Class frmHeadingTree
                     Exit Sub
                 End If
                 Dim noteExtension As String = Path.GetExtension(frmMain.CurrentlySelectedFile).ToLowerInvariant()
-                ' Determine markdown heading prefix based on the depth of parent nodes
+                ' Determine markdown heading prefix from the markers the heading was read with
                 Dim headingText As String = clickedNode.Text
                 ' The prefix is rebuilt from the node's own marker count (its Name), not from
                 ' tree depth: a heading that skips a level, such as "###" directly under "#",
@@ -274,7 +274,7 @@ Public Class frmHeadingTree
                 End Select
                 Dim completeMarkdownHeading As String = markdownHeadingPrefix & headingText
 
-                ' Find the heading index amongst similar (same text and level) headings here, since there may be multiple with same text
+                ' Find the heading index amongst similar (same text and markers) headings here, since there may be multiple with same text
                 Dim headingIndex As Integer = 1
                 ' PrevVisibleNode skips the children of collapsed nodes, so this count is right
                 ' only while every earlier node is expanded. The tree is always built fully
