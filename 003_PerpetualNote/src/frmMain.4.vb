@@ -247,13 +247,8 @@ Partial Public Class frmMain
             ' and size.
             If .SelectionFont Is Nothing Then
                 ' SelectionFont is Nothing when the selection mixes fonts: each character keeps
-                ' its own family and size.
-                Dim selStart As Integer = .SelectionStart, selLength As Integer = .SelectionLength
-                For i = selStart To selStart + selLength - 1
-                    .Select(i, 1)
-                    If .SelectionFont IsNot Nothing Then .SelectionFont = New Font(.SelectionFont, FontStyle.Regular)
-                Next
-                .Select(selStart, selLength)
+                ' its own family and size and loses every style bit.
+                SetSelectionFontStyles(rtb, FontStyle.Bold Or FontStyle.Italic Or FontStyle.Underline Or FontStyle.Strikeout, turnOff:=True)
             Else
                 .SelectionFont = New Font(.SelectionFont, FontStyle.Regular)
             End If

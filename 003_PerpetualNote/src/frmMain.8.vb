@@ -222,13 +222,13 @@ Partial Public Class frmMain
 #Region "Formatting and inserting"
     ''' <summary>
     ''' The selection mixes fonts: each character keeps its family and size and gets the style
-    ''' toggled, on when the first character lacks it, off when it has it.
+    ''' toggled, on when the first character lacks it, off when it has it (always off with turnOff).
     ''' </summary>
-    Private Sub SetSelectionFontStyles(target As RichTextBox, style As FontStyle)
+    Private Sub SetSelectionFontStyles(target As RichTextBox, style As FontStyle, Optional turnOff As Boolean = False)
         Dim selStart As Integer = target.SelectionStart
         Dim selLength As Integer = target.SelectionLength
         target.Select(selStart, 1)
-        Dim turnOn As Boolean = (target.SelectionFont.Style And style) = 0
+        Dim turnOn As Boolean = Not turnOff AndAlso (target.SelectionFont.Style And style) = 0
         For i = selStart To selStart + selLength - 1
             target.Select(i, 1)
             Dim f As Font = target.SelectionFont
