@@ -1,5 +1,4 @@
 using System;
-using System.Linq;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using System.IO;
@@ -8,10 +7,8 @@ using pzip.My;
 
 namespace pzip
 {
-    [StandardModule]
     internal static class Module1
     {
-        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining | System.Runtime.CompilerServices.MethodImplOptions.NoOptimization)]
         [STAThread]
         public static void Main()
         {
@@ -19,13 +16,12 @@ namespace pzip
             try
             {
                 Console.WriteLine("Windows command line zip utility by Contoso Labs");
-                string[] CommandArgs;
-                CommandArgs = Environment.GetCommandLineArgs();
-                int cnt = CommandArgs.Count();
+                string[] commandArgs = Environment.GetCommandLineArgs();
+                int cnt = commandArgs.Length;
                 if (cnt == 3)
                 {
-                    sourceFilePath = CommandArgs[1].ToString();
-                    destinationDirectoryPath = CommandArgs[2].ToString();
+                    sourceFilePath = commandArgs[1];
+                    destinationDirectoryPath = commandArgs[2];
                     Console.WriteLine("Running as: pzip  " + sourceFilePath + " " + destinationDirectoryPath);
                 }
                 else if (cnt == 1 || cnt == 2)
@@ -65,15 +61,11 @@ namespace pzip
                 // by the next run.
                 if (Directory.Exists(workingDirectoryPath))
                     DeleteDirectory(workingDirectoryPath);
-
-                return;
             }
             catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex);
                 Interaction.MsgBox(ex.Message);
                 Console.WriteLine(ex.ToString());
-                ProjectData.ClearProjectError();
             }
         }
 
@@ -85,22 +77,15 @@ namespace pzip
         {
             if (Directory.Exists(path))
             {
-                string[] files = Directory.GetFiles(path);
-                int i = 0;
-                while (i < files.Length)
+                foreach (string file in Directory.GetFiles(path))
                 {
-                    string file = files[i];
                     // The copy keeps the source's attributes; a read-only file cannot be deleted.
                     File.SetAttributes(file, FileAttributes.Normal);
                     File.Delete(file);
-                    i = checked(i + 1);
                 }
 
-                string[] dirs = Directory.GetDirectories(path);
-                
-                for (i = 0; i < dirs.Length; i++)
+                foreach (string dir in Directory.GetDirectories(path))
                 {
-                    string dir = dirs[i];
                     DeleteDirectory(dir);
                 }
                 Directory.Delete(path);

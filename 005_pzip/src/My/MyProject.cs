@@ -3,8 +3,7 @@ using Microsoft.VisualBasic.Devices;
 namespace pzip.My
 {
     /// <summary>
-    /// What Visual Basic's compiler made for the module before it was converted to C#: the
-    /// computer object of the Visual Basic run-time, whose FileSystem Module1 uses.
+    /// The computer object of the Visual Basic run-time, whose FileSystem Module1 uses.
     /// </summary>
     internal static class MyProject
     {
