@@ -66,8 +66,7 @@ Public Class Form1
                         ' rows plus later messages remain.
                         Using writer As New StreamWriter(outputFilePath, False, System.Text.Encoding.UTF8)
                             While reader.Read()
-                                Dim result As String = reader.GetString(0)
-                                writer.WriteLine(result)
+                                writer.WriteLine(reader.GetString(0))
                             End While
                         End Using
                     End Using
@@ -100,7 +99,7 @@ Public Class Form1
                 If line.Contains("|") Then
                     Dim part() As String = line.Split("|"c)
                     If part.Length = 2 Then
-                        Dim Dtitle As String = part(0).Trim
+                        Dim noteTitle As String = part(0).Trim
                         Dim tagString As String = part(1).Trim
                         ' Tokens are split on single spaces, and only tokens wrapped in [ ] are
                         ' kept. Empty tokens from repeated spaces are dropped.
@@ -113,7 +112,7 @@ Public Class Form1
                             ' Appends because many notes share one tag file. The folder was
                             ' emptied above, so each run starts fresh.
                             Using writer As New StreamWriter(tagFilepath, True, System.Text.Encoding.UTF8)
-                                writer.WriteLine($"[[{Dtitle}]]")
+                                writer.WriteLine($"[[{noteTitle}]]")
                             End Using
                         Next
 
@@ -142,7 +141,7 @@ Public Class Form1
                     While reader.Read()
                         ' Lets the form repaint, since this loop runs on the UI thread.
                         Application.DoEvents()
-                        Dim Dtitle As String = reader.GetString(0)
+                        Dim noteTitle As String = reader.GetString(0)
                         Dim noteText As String = reader.GetString(1)
 
                         ' Find all double bracketed words
@@ -150,7 +149,7 @@ Public Class Form1
 
                         ' Create a new text file with the title and double bracketed words
                         If doubleBracketedWords.Count > 0 Then
-                            Dim backlinkFilename As String = $"{Dtitle}.md"
+                            Dim backlinkFilename As String = $"{noteTitle}.md"
                             Dim backlinkFilepath As String = Path.Combine(outputFolder, backlinkFilename)
 
                             ' Overwrites: a later note with the same title, or a title matching a
@@ -162,7 +161,7 @@ Public Class Form1
                             End Using
                             AddToFile($"Created {backlinkFilename} with {doubleBracketedWords.Count} entries.")
                         Else
-                            AddToFile($"No double bracketed words found in {Dtitle}.")
+                            AddToFile($"No double bracketed words found in {noteTitle}.")
                         End If
                     End While
                 End Using
@@ -217,8 +216,7 @@ Public Class Form1
             folderDialog.Description = "Select folder"
             folderDialog.ShowNewFolderButton = True
             If folderDialog.ShowDialog() = DialogResult.OK Then
-                Dim selectedFolder As String = folderDialog.SelectedPath
-                txtTagFolder.Text = selectedFolder
+                txtTagFolder.Text = folderDialog.SelectedPath
             End If
         End Using
     End Sub
@@ -229,8 +227,7 @@ Public Class Form1
             fileDialog.Filter = "DB Files (*.db)|*.db"
             fileDialog.Multiselect = False
             If fileDialog.ShowDialog() = DialogResult.OK Then
-                Dim selectedFile As String = fileDialog.FileName
-                txtDB.Text = selectedFile
+                txtDB.Text = fileDialog.FileName
             End If
         End Using
     End Sub
