@@ -40,10 +40,8 @@ Public Class Form1
     ''' Duplicates are kept, and "[[]]" gives an empty string.
     ''' </summary>
     Public Function FindDoubleBracketedWords(text As String) As List(Of String)
-        Dim pattern As String = "\[\[(.*?)\]\]"
-        Dim matches As MatchCollection = Regex.Matches(text, pattern)
-        Dim results As List(Of String) = matches.Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToList()
-        Return results
+        Dim matches As MatchCollection = Regex.Matches(text, "\[\[(.*?)\]\]")
+        Return matches.Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToList()
     End Function
 
     Public Sub ProcessTags()
@@ -80,8 +78,7 @@ Public Class Form1
                         ' rows; the loop below reads them back from the same file.
                         Using writer As New StreamWriter(outputFilePath, False, System.Text.Encoding.UTF8)
                             While reader.Read()
-                                Dim firstColumn As String = reader.GetString(0)
-                                writer.WriteLine(firstColumn)
+                                writer.WriteLine(reader.GetString(0))
                             End While
                         End Using
                     End Using
@@ -259,8 +256,7 @@ Public Class Form1
                         End If
 
                         ' A tag repeated on the line adds a repeated connection.
-                        Dim connection As New Connection(sourceBox, tagBoxDictionary(tagName), boxes)
-                        connections.Add(connection)
+                        connections.Add(New Connection(sourceBox, tagBoxDictionary(tagName), boxes))
                     Next
                 End If
 
@@ -271,8 +267,7 @@ Public Class Form1
                     ' A link connects only when its text equals a full TITLE exactly, including
                     ' case and extension; other links are dropped.
                     If boxDictionary.ContainsKey(targetTitle) Then
-                        Dim connection As New Connection(sourceBox, boxDictionary(targetTitle), boxes)
-                        connections.Add(connection)
+                        connections.Add(New Connection(sourceBox, boxDictionary(targetTitle), boxes))
                     End If
                 Next
             Next
@@ -298,10 +293,10 @@ Public Class Form1
     ''' Hiding these controls leaves only the GraphML export reachable from the form.
     ''' </summary>
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim txtLn As String = "This application must be kept in same folder as of Perpetual Notes.exe file." & vbCrLf
-        txtLn &= "Run this application to generate a GraphML file, to use with GraphML visualzation tools like Gephi" & vbCrLf
-        txtLn &= "Output log is written in PN_Graph.txt file." & vbCrLf
-        txtHelp.Text = txtLn
+        Dim helpText As String = "This application must be kept in same folder as of Perpetual Notes.exe file." & vbCrLf
+        helpText &= "Run this application to generate a GraphML file, to use with GraphML visualzation tools like Gephi" & vbCrLf
+        helpText &= "Output log is written in PN_Graph.txt file." & vbCrLf
+        txtHelp.Text = helpText
         Button1.Visible = False
         Button2.Visible = False
         Label3.Visible = False
@@ -348,10 +343,7 @@ Public Class Form1
             ' Show dialog and get result
             If folderDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 ' User selected a folder
-
-                Dim selectedFolderPath As String = folderDialog.SelectedPath
-                txtTagFolder.Text = selectedFolderPath
-
+                txtTagFolder.Text = folderDialog.SelectedPath
             End If
         End Using
     End Sub
@@ -364,8 +356,7 @@ Public Class Form1
             ' Show dialog and check user action
             If openFileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 ' User selected a file
-                Dim fileName As String = openFileDialog.FileName
-                txtDB.Text = fileName
+                txtDB.Text = openFileDialog.FileName
             End If
         End Using
     End Sub

@@ -125,7 +125,7 @@ Module GraphML
             Dim doc = New XDocument(
             New XDeclaration("1.0", "UTF-8", "yes"),
             New XElement(
-                XName.Get("graphml", "http://graphml.graphdrawing.org/xmlns"),
+                gml + "graphml",
                 New XElement(gml + "key",
                     New XAttribute("id", "type"),
                     New XAttribute("for", "node"),
@@ -150,9 +150,9 @@ Module GraphML
     ''' </summary>
     Private Function ExtractBracketTags(line As String) As List(Of String)
         ' For "[a] [ b ] [ ]" this yields "a" and "b"; blank contents are dropped.
-        Dim colors = System.Text.RegularExpressions.Regex.Matches(line, "\[([^\]]+)\]")
+        Dim matches = Regex.Matches(line, "\[([^\]]+)\]")
         Dim baseTags As New List(Of String)()
-        For Each m As Match In colors
+        For Each m As Match In matches
             Dim baseTag = m.Groups(1).Value.Trim()
             If baseTag.Length > 0 Then
                 baseTags.Add(baseTag)
@@ -165,7 +165,7 @@ Module GraphML
     Private Function FindDoubleBracketedWordsGml(text As String) As List(Of String)
         ' Contents are not trimmed, and Distinct compares case-sensitively, so [[Foo]] and [[foo]]
         ' give two edges to one case-insensitive node.
-        Dim matches = System.Text.RegularExpressions.Regex.Matches(text, "\[\[([^\]]+)\]\]")
+        Dim matches = Regex.Matches(text, "\[\[([^\]]+)\]\]")
         Dim results As New List(Of String)()
         For Each m As Match In matches
             results.Add(m.Groups(1).Value)
