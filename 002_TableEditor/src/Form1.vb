@@ -14,27 +14,27 @@ Public Class Form1
 
         Try
             Dim str As String
-            Dim CurRow, CurCol As Integer
+            Dim markerPos, CurCol As Integer
 
             str = rtb.Rtf
-            Const G2 As String = "\pard\intbl"
+            Const TableParagraph As String = "\pard\intbl"
             Dim rowStart, rowEnd As Integer
-            CurRow = InStr(str, FindThis)
+            markerPos = InStr(str, FindThis)
             ' The row runs from the last table paragraph before the marker up to the next \row.
             ' The column is the number of \cell words before the marker plus one. A marker in the
             ' third cell has two before it, giving 3.
-            rowStart = InStrRev(str, G2, CurRow)
-            rowEnd = InStr(CurRow, str, "\row")
+            rowStart = InStrRev(str, TableParagraph, markerPos)
+            rowEnd = InStr(markerPos, str, "\row")
             s = str.Substring(rowStart, rowEnd - rowStart)
 
-            CurRow = InStr(s, FindThis)
-            Dim row As Integer
-            row = 1
+            markerPos = InStr(s, FindThis)
+            Dim cellPos As Integer
+            cellPos = 1
             CurCol = 0
-            Do While row <> 0
+            Do While cellPos <> 0
                 ' InStr returns 0 once no further \cell is found, which ends the loop.
-                row = InStr(row + 1, s, "\cell")
-                If row < CurRow And row <> 0 Then CurCol += 1
+                cellPos = InStr(cellPos + 1, s, "\cell")
+                If cellPos < markerPos And cellPos <> 0 Then CurCol += 1
             Loop
             ' The result is 1-based. On an exception the message is shown and 0 is returned.
             GetCurCol = CurCol + 1
@@ -58,7 +58,7 @@ Public Class Form1
             Do Until pos > 0
                 s = InStr(s + 1, str, "\trowd")
                 rowend = InStr(s, str, "\row")
-                pos = InStr(str.Substring(s, rowend - s), "\'a7")
+                pos = InStr(str.Substring(s, rowend - s), FindThis)
                 GetCurRow += 1
             Loop
         Catch ex As Exception
@@ -74,9 +74,9 @@ Public Class Form1
             ' escaping. They are turned back into backslashes when cells are copied out.
             Dim paras As String() = rtb.Rtf.Replace("\", "¬").Split(vbCrLf)
             Dim RtfTableStr As String = ""
-            For Myloop = 0 To paras.Length - 1
-                If InStr(Trim(paras(Myloop)).ToString, "¬pard¬intbl") > 0 Then
-                    RtfTableStr += paras(Myloop)
+            For paraIndex = 0 To paras.Length - 1
+                If InStr(Trim(paras(paraIndex)), "¬pard¬intbl") > 0 Then
+                    RtfTableStr += paras(paraIndex)
                 End If
             Next
 
@@ -267,7 +267,7 @@ Public Class Form1
         rtb.Rtf = rtb.Rtf.Replace(FindThis, "")
     End Sub
 
-    Public Sub InsertColunnLeft()
+    Public Sub InsertColumnLeft()
         rtb.SelectedText = InsertThis
         Dim TableData(,) As String
         TableData = RtfTableToArray()
@@ -404,7 +404,7 @@ Public Class Form1
     End Sub
 
     Private Sub tlbInsertColumnLeft_Click(sender As Object, e As EventArgs) Handles tlbInsertColumnLeft.Click
-        InsertColunnLeft()
+        InsertColumnLeft()
     End Sub
 
     Private Sub tlbInsertColumnRight_Click(sender As Object, e As EventArgs) Handles tlbInsertColumnRight.Click
