@@ -2,7 +2,6 @@ Imports System
 Imports System.IO
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
-Imports System.Collections
 
 ''' <summary>
 ''' The only form of the app. The current tool is chosen by the bDraw flags, and CurrentPen is
@@ -45,7 +44,6 @@ Public Class frmDoodl
     ''' True only while MouseUp captures the click that places the text.
     ''' </summary>
     Dim bPlaceText As Boolean = False
-    Dim bitmapObject As Bitmap
 
     '****************************************************************************************************
     Private Sub FileOpen(Optional ByVal f As String = Nothing)
@@ -60,7 +58,7 @@ Public Class frmDoodl
             End If
 
             If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
-                pix.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(OpenFileDialog1.FileName())))
+                pix.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(OpenFileDialog1.FileName)))
                 ToolStripStatusLabel1.Text = OpenFileDialog1.FileName
             End If
 
@@ -209,22 +207,20 @@ Public Class frmDoodl
             '(2) filename or #PN#
 
             Dim myFileName As String = Nothing
-            Dim args As String()
-
-            args = System.Environment.GetCommandLineArgs()
+            Dim args As String() = System.Environment.GetCommandLineArgs()
             ' args(0) is the executable path, so a count of 1 means no arguments. Counts above 2
             ' are ignored.
-            Select Case args.Count
+            Select Case args.Length
                 Case 1
                     'Do nothing
                 Case 2
                     ' This flag turns on the button that copies the image and exits, instead of
                     ' opening a file.
-                    If args(1).ToString = "#PN#" Then
+                    If args(1) = "#PN#" Then
                         ToolStripPN.Visible = True
                     Else
-                        If File.Exists(args(1).ToString) Then
-                            myFileName = args(1).ToString
+                        If File.Exists(args(1)) Then
+                            myFileName = args(1)
                         End If
                         ' If the named file does not exist, myFileName stays Nothing and FileOpen
                         ' shows the open dialog.
@@ -499,8 +495,7 @@ Public Class frmDoodl
         ' The guard keeps Pop from throwing on an empty stack. Each snapshot is the picture before
         ' a stroke or shape; it is shown once and is not pushed back.
         If UndoStack.Count > 0 Then
-            bitmapObject = UndoStack.Pop()
-            pix.Image = bitmapObject
+            pix.Image = UndoStack.Pop()
             pix.Invalidate()
         End If
 
