@@ -45,23 +45,23 @@ Module Calculate
         Return result
     End Function
 
-    Public Function GetSumFromText(ByVal q As String) As String
+    Public Function GetSumFromText(ByVal text As String) As String
         Dim sum As String
         Try
             ' Only digits, dots, minus signs and spaces remain; "3 apples, 4.5 kg" leaves "3 4.5"
             ' pieces summing to 7.5, while "a1b2" joins into "12".
-            q = Regex.Replace(q, "[^0-9.\- ]", "")
+            text = Regex.Replace(text, "[^0-9.\- ]", "")
             Dim numbers As String()
-            Dim tt_values As New List(Of Double)
-            numbers = q.Split(" "c)
+            Dim values As New List(Of Double)
+            numbers = text.Split(" "c)
             For i = 0 To numbers.Length - 1
                 ' Pieces IsNumeric rejects, such as empty strings from repeated spaces, are
                 ' skipped; with no numbers the sum is 0.
                 If IsNumeric(numbers(i)) Then
-                    tt_values.Add(CDbl(numbers(i)))
+                    values.Add(CDbl(numbers(i)))
                 End If
             Next
-            sum = CStr(tt_values.Sum())
+            sum = CStr(values.Sum())
         Catch ex As Exception
             sum = "Sum Error " & ex.Message
         End Try

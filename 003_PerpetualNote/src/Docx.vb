@@ -13,11 +13,9 @@ Module Docx
 
     Public Function ReadDOCXasRTF(WordFilePath As String) As String
 
-        Dim WordFileName As String = WordFilePath
-
         Dim doc As New XmlDocument()
 
-        Using zip As ZipArchive = ZipFile.Open(WordFileName, ZipArchiveMode.Read)
+        Using zip As ZipArchive = ZipFile.Open(WordFilePath, ZipArchiveMode.Read)
             Dim entry As ZipArchiveEntry = zip.GetEntry("word/document.xml")
             Dim reader As New StreamReader(entry.Open(), System.Text.Encoding.UTF8)
             doc.LoadXml(reader.ReadToEnd)
@@ -52,11 +50,11 @@ Module Docx
         For Each body As XmlNode In bodyNodes
             For Each paragraph As XmlNode In body
                 If paragraph.LocalName = "p" Then
-                    For Each pStyle As XmlNode In paragraph
-                        If pStyle.LocalName = "pPr" Then
-                            For Each nd As XmlNode In pStyle
+                    For Each paraNode As XmlNode In paragraph
+                        If paraNode.LocalName = "pPr" Then
+                            For Each nd As XmlNode In paraNode
                                 If nd.LocalName = "pStyle" Then
-                                    Dim txt = nd.OuterXml.ToString
+                                    Dim txt = nd.OuterXml
                                     If txt.Contains("Title") Then
                                         StyleMode = "Title"
                                     ElseIf txt.Contains("Heading1") Or txt.Contains("Heading2") Then
@@ -202,20 +200,20 @@ Module Docx
         Return True
     End Function
 
-    Public Function DocxToRtftUsingWord(DOCXfilename As String) As String
+    Public Function DocxToRtfUsingWord(DOCXfilename As String) As String
         Try
             Dim objWord As Object = Activator.CreateInstance(Type.GetTypeFromProgID("Word.Application"))
             objWord.Documents.Open(DOCXfilename)
             objWord.ActiveWindow.Selection.WholeStory()
             objWord.ActiveWindow.Selection.Copy()
-            DocxToRtftUsingWord = Clipboard.GetDataObject().GetData(DataFormats.Rtf).ToString()
+            DocxToRtfUsingWord = Clipboard.GetDataObject().GetData(DataFormats.Rtf).ToString()
             objWord.Quit()
         Catch ex As Exception
-            Return $"{ex.Message}"
+            Return ex.Message
         End Try
     End Function
 
-    Public Sub ReadHTMLasRTF(HtmlFilePath As String, rtbx As System.Windows.Forms.RichTextBox)
+    Public Sub ReadHTMLasRTF(HtmlFilePath As String, targetRtb As System.Windows.Forms.RichTextBox)
 
         Try
             If Not File.Exists(HtmlFilePath) Then
@@ -302,34 +300,34 @@ Module Docx
             Dim rtfContent As String = CType(Clipboard.GetData(DataFormats.Rtf), String)
             rtfContent = rtfContent.Replace("Times New Roman", "Arial")
 
-            rtbx.Clear()
-            rtbx.Rtf = rtfContent
+            targetRtb.Clear()
+            targetRtb.Rtf = rtfContent
 
             For Each imgInfo As ImportedImage In importedImages
                 Using imgToInsert As Image = LoadHtmlImage(imgInfo.Source, HtmlFilePath)
                     If imgToInsert Is Nothing Then
-                        Dim phIndex As Integer = rtbx.Find(imgInfo.Placeholder)
+                        Dim phIndex As Integer = targetRtb.Find(imgInfo.Placeholder)
                         If phIndex >= 0 Then
-                            rtbx.Select(phIndex, imgInfo.Placeholder.Length)
-                            rtbx.SelectedText = "[Image missing: " & imgInfo.Source & "]"
+                            targetRtb.Select(phIndex, imgInfo.Placeholder.Length)
+                            targetRtb.SelectedText = "[Image missing: " & imgInfo.Source & "]"
                         End If
                         Continue For
                     End If
 
-                    Dim placeholderIndex As Integer = rtbx.Find(imgInfo.Placeholder, 0, RichTextBoxFinds.None)
+                    Dim placeholderIndex As Integer = targetRtb.Find(imgInfo.Placeholder, 0, RichTextBoxFinds.None)
                     If placeholderIndex >= 0 Then
-                        rtbx.Select(placeholderIndex, imgInfo.Placeholder.Length)
+                        targetRtb.Select(placeholderIndex, imgInfo.Placeholder.Length)
 
                         Using img As New Bitmap(imgToInsert)
                             Clipboard.SetImage(img)
-                            rtbx.Paste()
+                            targetRtb.Paste()
                         End Using
                     End If
                 End Using
             Next
 
-            rtbx.SelectionStart = 0
-            rtbx.SelectionLength = 0
+            targetRtb.SelectionStart = 0
+            targetRtb.SelectionLength = 0
 
             br.Dispose()
             frmHidden.Dispose()

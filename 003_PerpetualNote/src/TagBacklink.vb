@@ -185,7 +185,7 @@ Module TagBacklink
                 .MaximizeBox = False,
                 .Height = 700,
                 .Width = 300,
-                .Icon = frmMain.ConvertBitmapToIcon(CType(My.Resources.ResourceManager.GetObject("tag"), Bitmap))
+                .Icon = frmMain.ConvertBitmapToIcon(My.Resources.tag)
             }
 
             ' CREATE TreeView

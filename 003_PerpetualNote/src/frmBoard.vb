@@ -9,7 +9,7 @@ Public Class frmBoard
     Private layoutFilePath As String
 
     Private lastRightClickPoint As Point
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmBoard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = "Notes Board - Right click to insert note and then drag note to move/resize. Notes are read only."
         Me.DoubleBuffered = True
         Me.BackColor = Color.WhiteSmoke
@@ -22,9 +22,9 @@ Public Class frmBoard
         Me.ContextMenuStrip = contextMenu
 
         ' Remember right-click location
-        AddHandler Me.MouseDown, AddressOf Form1_MouseDown
+        AddHandler Me.MouseDown, AddressOf frmBoard_MouseDown
     End Sub
-    Private Sub Form1_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub frmBoard_MouseDown(sender As Object, e As MouseEventArgs)
         If e.Button = MouseButtons.Right Then
             ' Kept in form client coordinates and used as the top-left of the next inserted note.
             lastRightClickPoint = e.Location
@@ -40,7 +40,7 @@ Public Class frmBoard
             End If
         End Using
     End Sub
-    Private Sub NewtRtf_Click(sender As Object, e As EventArgs)
+    Private Sub NewRtf_Click(sender As Object, e As EventArgs)
         ' Create a new empty note
         CreateRtfPanelAt(lastRightClickPoint, "")
     End Sub
@@ -137,8 +137,8 @@ Public Class frmBoard
         If e.Button = MouseButtons.Left Then
             ' The clicked note moves above the others.
             p.BringToFront()
-            Dim p2 As Point = e.Location
-            If IsInResizeZone(p, p2) Then
+            Dim clickPoint As Point = e.Location
+            If IsInResizeZone(p, clickPoint) Then
                 isResizing = True
                 resizingControl = p
                 resizeStartSize = p.Size
@@ -147,7 +147,7 @@ Public Class frmBoard
                 resizeStartMouse = p.PointToScreen(e.Location)
             Else
                 draggingControl = p
-                dragOffset = p2
+                dragOffset = clickPoint
             End If
         End If
     End Sub
@@ -210,9 +210,9 @@ Public Class frmBoard
                         Dim h = panel.Height
                         ' A non-string Tag is saved as an empty path, which reloads as an empty
                         ' note.
-                        Dim path2 = If(TryCast(rtb.Tag, String), "")
+                        Dim notePath = If(TryCast(rtb.Tag, String), "")
                         ' One note per line as path|x|y|w|h, for example "a.rtf|20|40|300|180".
-                        writer.WriteLine(String.Join("|", path2, x, y, w, h))
+                        writer.WriteLine(String.Join("|", notePath, x, y, w, h))
                     End If
                 End If
 

@@ -14,11 +14,11 @@ Public Class frmConfig
     ''' keep their designer defaults.
     ''' </summary>
     Private Sub frmConfig_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim WarningMsgtext As String = "Normal (slow) search finds a string by looking at content of each file. This is a slow process." & vbCrLf
-        WarningMsgtext &= "Fast search uses an index in a database where it replicates text of each note - hence this a very fast operation" & vbCrLf
-        WarningMsgtext &= "We recommend using fast search. It requires keeping index database up to date. This happens automatically once you enable this option." & vbCrLf
-        WarningMsgtext &= "This feature works only for notes in primary notes folder." & vbCrLf
-        WarningMsgtext &= "If notes are modified outside of Perpetual Notes, then index database will be out of sync and hence index has to be rebuilt."
+        Dim fastSearchInfo As String = "Normal (slow) search finds a string by looking at content of each file. This is a slow process." & vbCrLf
+        fastSearchInfo &= "Fast search uses an index in a database where it replicates text of each note - hence this a very fast operation" & vbCrLf
+        fastSearchInfo &= "We recommend using fast search. It requires keeping index database up to date. This happens automatically once you enable this option." & vbCrLf
+        fastSearchInfo &= "This feature works only for notes in primary notes folder." & vbCrLf
+        fastSearchInfo &= "If notes are modified outside of Perpetual Notes, then index database will be out of sync and hence index has to be rebuilt."
 
         Try
             ' Only this value sets InitiallyFastSearchEnabled. The config value read below decides
@@ -32,7 +32,7 @@ Public Class frmConfig
 
             Dim configFile As Configuration = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
 
-            txtFastSearch.Text = WarningMsgtext
+            txtFastSearch.Text = fastSearchInfo
 
             txtFolderPath.Text = configFile.AppSettings.Settings("FolderPathForNotes").Value
             txtExtnList.Text = configFile.AppSettings.Settings("ExtensionList").Value

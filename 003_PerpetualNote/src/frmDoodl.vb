@@ -216,7 +216,7 @@ Public Class frmDoodl
             If SelectedShape.FillBrush IsNot Nothing Then
                 ' Only SolidBrush fills are recorded; a shape with any other brush type is copied
                 ' without a fill.
-                Dim solidBrush As SolidBrush = TryCast(DirectCast(SelectedShape, DoodleShape).FillBrush, SolidBrush)
+                Dim solidBrush As SolidBrush = TryCast(SelectedShape.FillBrush, SolidBrush)
                 If solidBrush IsNot Nothing Then
                     s.FillColor = solidBrush.Color.ToArgb()
                 End If
@@ -485,10 +485,10 @@ Public Class frmDoodl
                 Case ".png"
                     ' ---------- Save as PNG  ----------
                     ' Create a bitmap sized to the PictureBox
-                    Dim qBmp As New Bitmap(pix.Width, pix.Height)
+                    Dim pngBitmap As New Bitmap(pix.Width, pix.Height)
 
                     ' Draw everything (background + shapes) into the bitmap
-                    Using g As Graphics = Graphics.FromImage(qBmp)
+                    Using g As Graphics = Graphics.FromImage(pngBitmap)
                         ' Same background fill as the clipboard code
                         g.Clear(Color.White)
                         ' Same rendering as the whole-canvas copy in FileCopy; keep the two in
@@ -507,7 +507,7 @@ Public Class frmDoodl
                     End Using
 
                     ' Write the PNG out
-                    qBmp.Save(filePath, System.Drawing.Imaging.ImageFormat.Png)
+                    pngBitmap.Save(filePath, System.Drawing.Imaging.ImageFormat.Png)
 
             End Select
             ' Also set after a PNG save, so the next save writes a PNG to the same path.
@@ -582,10 +582,10 @@ Public Class frmDoodl
                     ' out; Z joins the last point back to the first.
                     If f.Points.Count > 2 Then
                         Dim pathData = "M " & String.Join(" L ", f.Points.Select(Function(p) $"{p.X} {p.Y}")) & " Z"
-                        Dim sfillAttr = If(f.FillBrush IsNot Nothing,
+                        Dim fillAttr = If(f.FillBrush IsNot Nothing,
                                   $"fill='#{DirectCast(f.FillBrush, SolidBrush).Color.R:X2}{DirectCast(f.FillBrush, SolidBrush).Color.G:X2}{DirectCast(f.FillBrush, SolidBrush).Color.B:X2}'",
                                   "fill='none'")
-                        svgBuilder.AppendLine($"<path d='{pathData}' stroke='#{f.Pen.Color.R:X2}{f.Pen.Color.G:X2}{f.Pen.Color.B:X2}' stroke-width='{f.Pen.Width}' {sfillAttr} />")
+                        svgBuilder.AppendLine($"<path d='{pathData}' stroke='#{f.Pen.Color.R:X2}{f.Pen.Color.G:X2}{f.Pen.Color.B:X2}' stroke-width='{f.Pen.Width}' {fillAttr} />")
                     End If
 
                 Case GetType(TextShape)

@@ -204,17 +204,17 @@ Partial Public Class frmMain
             If (File.Exists(TextFileName)) Then
                 Using r As New StreamReader(TextFileName, System.Text.Encoding.UTF8)
 
-                    Dim line As New StringBuilder
+                    Dim content As New StringBuilder
                     While (Not r.EndOfStream)
                         ' Every line, the last included, gets CRLF. LF-only files therefore load
                         ' with CRLF, and the text always ends in a line break that
                         ' SavePlainTextFile writes back.
-                        line.Append(r.ReadLine + vbCrLf)
+                        content.Append(r.ReadLine + vbCrLf)
                         ' DoEvents per line keeps the window responsive on large files, but it
                         ' lets other events run before box.Text is set.
                         Application.DoEvents()
                     End While
-                    box.Text = line.ToString
+                    box.Text = content.ToString
                 End Using
                 rtb.Visible = False
                 box.Visible = True
@@ -290,9 +290,9 @@ Partial Public Class frmMain
             ' If the file type is neither 1 nor 2, aText is Nothing and this throws. The Catch
             ' then shows a dialog and "Untitled" is returned.
             If (aText(0).Length < MaxTitleLength) Then
-                sReturn = aText(0).ToString
+                sReturn = aText(0)
             Else
-                sReturn = aText(0).ToString.Substring(0, MaxTitleLength - 1) ' automatic shorten to max title length
+                sReturn = aText(0).Substring(0, MaxTitleLength - 1) ' automatic shorten to max title length
             End If
 
             ' Invalid file name characters are removed after the cut, so the title can end up
@@ -318,15 +318,13 @@ Partial Public Class frmMain
                 ' Only notes without a file name and with more than 3 characters are saved. A
                 ' first line "Shopping list" gives "~ Shopping list.rtf" in FolderPathForNotes.
                 If IsNothing(CurrentlySelectedFile) And (rtb.TextLength > 3) Then
-                    Dim currentFileName As String = ""
-                    currentFileName = "~ " & GetNoteTitle()
+                    Dim currentFileName As String = "~ " & GetNoteTitle()
                     SaveCurrentFile(FolderPathForNotes & "\" & currentFileName & ".rtf")
                 End If
             Else
                 If DetectFileType() = 2 Then ' TEXTBOX
                     If IsNothing(CurrentlySelectedFile) And (box.TextLength > 3) Then
-                        Dim currentFileName As String = ""
-                        currentFileName = "~ " & GetNoteTitle()
+                        Dim currentFileName As String = "~ " & GetNoteTitle()
                         SaveCurrentFile(FolderPathForNotes & "\" & currentFileName & ".txt")
                     End If
                 End If
@@ -432,8 +430,8 @@ Partial Public Class frmMain
             End If
             ' --------------------- SEARCH IN HISTORY -----------------
             Dim dSearchedDate As DateTime
-            If File.Exists(SeachHistoryLog) And FolderPathForNotes = ConfigurationManager.AppSettings("FolderPathForNotes") Then
-                Using sr As StreamReader = New StreamReader(SeachHistoryLog)
+            If File.Exists(SearchHistoryLog) And FolderPathForNotes = ConfigurationManager.AppSettings("FolderPathForNotes") Then
+                Using sr As StreamReader = New StreamReader(SearchHistoryLog)
                     While (sr.Peek <> -1) ' not last line
                         Dim LogEntries() As String = sr.ReadLine.Split("|")
                         ' The key is the whole lowercased search box text, so "abc;def" and
@@ -498,7 +496,7 @@ Partial Public Class frmMain
                                         End If
                                     End If
                                 Else
-                                    Dim resultText As Object = My.Computer.FileSystem.ReadAllText(sFile).ToLower
+                                    Dim resultText As String = My.Computer.FileSystem.ReadAllText(sFile).ToLower
                                     If (resultText.Contains(sFindword)) Then
                                         If IsNothing(lvFiles.FindItemWithText(System.IO.Path.GetFileName(sFile))) Then ' OK - Insert the text
                                             ListviewAddItem(System.IO.Path.GetFileName(sFile), 5)
@@ -531,7 +529,7 @@ Partial Public Class frmMain
                                     End If
                                 Next
                             Else
-                                Dim resultText As Object = My.Computer.FileSystem.ReadAllText(sFile).ToLower
+                                Dim resultText As String = My.Computer.FileSystem.ReadAllText(sFile).ToLower
                                 For Each sFindword In wordsToFind
                                     iStep += 1
                                     ToolStripProgressBar1.Value = CInt(iStep * 100 / iAllSteps)
@@ -593,10 +591,10 @@ SearchDone:
             ' Anything other than "Any" is logged as "all".
             If cboAllAny.Text = "Any" Then allany = "any" Else allany = "all"
             ' ---
-            If Not File.Exists(SeachHistoryLog) Then File.Create(SeachHistoryLog).Dispose()
-            Dim LogEntries As New List(Of String)(File.ReadAllLines(SeachHistoryLog))
+            If Not File.Exists(SearchHistoryLog) Then File.Create(SearchHistoryLog).Dispose()
+            Dim LogEntries As New List(Of String)(File.ReadAllLines(SearchHistoryLog))
 
-            Dim oFindText As Integer = -1
+            Dim matchingRow As Integer = -1
             Dim Columns() As String
             ' ------ PREVIOUS HISTORY LOOP ------------------------------------------------------
             For i As Integer = 0 To LogEntries.Count - 1
@@ -605,24 +603,24 @@ SearchDone:
                 ' replaces an earlier "all" entry for the same text. If several rows match, only
                 ' the last one is removed.
                 If Columns(0) = txtSearch.Text.ToLower Then
-                    oFindText = i ' store the number of current search word row to eliminate duplicates in case...
+                    matchingRow = i ' store the number of current search word row to eliminate duplicates in case...
                 End If
             Next i
             ' ----- ELIMINATE PREVIOUS EQUAL SEARCH WORD ENTRIES -----------------------
-            If oFindText <> -1 Then
-                LogEntries.RemoveAt(oFindText)
+            If matchingRow <> -1 Then
+                LogEntries.RemoveAt(matchingRow)
             End If
 
             ' ------- rewrite with previous matches but not this time --------------------------------
-            File.WriteAllLines(SeachHistoryLog, LogEntries)
+            File.WriteAllLines(SearchHistoryLog, LogEntries)
 
             '---------------------------
-            Dim sw As New StreamWriter(SeachHistoryLog, True)
+            Dim sw As New StreamWriter(SearchHistoryLog, True)
             Dim sFiles As String = Nothing
             For i As Integer = 0 To lvFiles.Items.Count - 1
                 ' Each name is preceded by "¦", so the field starts with an empty element. The
                 ' reader skips empty entries for this reason.
-                sFiles &= "¦" & lvFiles.Items(i).Text.ToString
+                sFiles &= "¦" & lvFiles.Items(i).Text
             Next
             ' This date format must stay in step with the ParseExact pattern used when reading the
             ' log. If they differ, history lookups throw and the search ends in an error dialog.

@@ -3,14 +3,13 @@ Imports System.Configuration
 Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Text
-Imports WinForms = System.Windows.Forms
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Private Sub FindWordPTB(FindNext As Boolean)
         Try
-            Dim LenWTF As Integer = 0
+            Dim findLength As Integer = 0
             If FindNext = False Then
                 gWordToFind = InputBox("What to search for?", "Find", GetDefaultFindText)
                 If gWordToFind = "" Then Exit Sub
@@ -20,11 +19,11 @@ Partial Public Class frmMain
             ' step through the matches. After a miss the position is -1, so the next search starts
             ' again at 0. Both sides are lowercased, which makes the match case-insensitive.
             gLastFindPos = box.Text.ToLower().IndexOf(gWordToFind, gLastFindPos + 1)
-            LenWTF = gWordToFind.Length
+            findLength = gWordToFind.Length
             If gLastFindPos <> -1 Then
                 box.Focus()
                 box.SelectionStart = gLastFindPos
-                box.SelectionLength = LenWTF
+                box.SelectionLength = findLength
                 box.ScrollToCaret()
             Else
                 MessageBox.Show("Searched string not found.", "Find", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -60,11 +59,11 @@ Partial Public Class frmMain
             sb.Append("{\rtf1\fbidis\ansi\ansicpg1252\deff0\deflang1033{\fonttbl{\f0\fswiss\fprq2\fcharset0 Calibri;}{\f1\fnil\fcharset0 Microsoft Sans Serif;}}")
             sb.Append("\viewkind4\uc1\trowd\trgaph108\trleft5\trbrdrt\brdrs\brdrw10 \trbrdrl\brdrs\brdrw10 \trbrdrb\brdrs\brdrw10 \trbrdrr\brdrs\brdrw10 ")
 
-            Const TWIP As String = "\cellx"
+            Const CellBoundary As String = "\cellx"
 
             For i = 1 To col
                 sb.Append("\clbrdrt\brdrw15\brdrs\clbrdrl\brdrw15\brdrs\clbrdrb\brdrw15\brdrs\clbrdrr\brdrw15\brdrs")
-                sb.Append(TWIP & cellWidth * i)
+                sb.Append(CellBoundary & cellWidth * i)
             Next
 
             sb.Append("\pard\intbl\ltrpar\sl252\slmult1\lang3082\f0\fs22" & String.Concat(Enumerable.Repeat("\cell", col)) & "\row")
@@ -96,10 +95,10 @@ Partial Public Class frmMain
 
         ' Read-only mode also stops the auto-save timer and turns auto-save off.
         If b = False Then
-            gAutoSaveEndabled = True
+            gAutoSaveEnabled = True
             timSave.Enabled = True
         ElseIf b = True Then
-            gAutoSaveEndabled = False
+            gAutoSaveEnabled = False
             timSave.Enabled = False
         End If
 
@@ -118,7 +117,6 @@ Partial Public Class frmMain
     Public Sub LoadFilesInList(Optional SortOrder As Integer = 0)
         Try
             lvFiles.Items.Clear()
-            Dim FolderPath As New DirectoryInfo(FolderPathForNotes)
             Dim extensions As String() = ConfigurationManager.AppSettings("ExtensionList").Split("|"c)
 
             Dim files() As String = Nothing
@@ -140,21 +138,21 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Public Sub SaveCurrentFile(x As String)
+    Public Sub SaveCurrentFile(filePath As String)
         Try
-            If IsNothing(x) Then Exit Sub
-            WriteInLog("SaveCurrentFile with " & x)
+            If IsNothing(filePath) Then Exit Sub
+            WriteInLog("SaveCurrentFile with " & filePath)
             ' The extension check is case-sensitive, so only a lowercase ".rtf" is saved as rich
             ' text.
-            If Path.GetExtension(x) = ".rtf" Then
-                SaveRichTextFile(x)
-            ElseIf Not gNonTextExtn.Contains(Path.GetExtension(x)) Then
-                SavePlainTextFile(x)
+            If Path.GetExtension(filePath) = ".rtf" Then
+                SaveRichTextFile(filePath)
+            ElseIf Not gNonTextExtn.Contains(Path.GetExtension(filePath)) Then
+                SavePlainTextFile(filePath)
             Else
                 MessageBox.Show("Error saving file.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             gContentChanged = False
-            UpdateIndexDB(DBfilepath, IO.Path.GetFileName(x), 0)
+            UpdateIndexDB(DBfilepath, IO.Path.GetFileName(filePath), 0)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "SaveCurrentFile error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             If gDbg = 1 Then WriteInLog(ex.ToString)
@@ -163,7 +161,7 @@ Partial Public Class frmMain
 
     Public Sub RefreshRTB()
         ' Pending edits are saved before the editors are cleared, otherwise they would be lost.
-        If Not IsNothing(CurrentlySelectedFile) And gAutoSaveEndabled And gContentChanged = True Then SaveCurrentFile(CurrentlySelectedFile)
+        If Not IsNothing(CurrentlySelectedFile) And gAutoSaveEnabled And gContentChanged = True Then SaveCurrentFile(CurrentlySelectedFile)
         rtb.Clear()
         ZoomRTB()
         box.Clear()
@@ -178,9 +176,9 @@ Partial Public Class frmMain
             If ThisRTB.Rtf.Contains("\cellx") Then rtb.AppendText(StrDup(FindOccurrenceCount(ThisRTB.Rtf, "cellx") + 1, " "))
             ' Several words can be given, separated by semicolons. Each word is highlighted on its
             ' own.
-            Dim mArray() As String = WordsToSearch.Split(";")
-            For Each pcs In mArray
-                gWordToFind = pcs
+            Dim words() As String = WordsToSearch.Split(";")
+            For Each word In words
+                gWordToFind = word
                 gLastFindPos = -Len(gWordToFind)
                 While gLastFindPos <> -1
                     ' Each search starts one word length past the last hit, so highlights do not
@@ -188,7 +186,7 @@ Partial Public Class frmMain
                     gLastFindPos = ThisRTB.Find(gWordToFind, gLastFindPos + Len(gWordToFind), ThisRTB.TextLength, RichTextBoxFinds.WholeWord)
                     If gLastFindPos < 0 Then Exit While
                     ThisRTB.SelectionStart = gLastFindPos
-                    ThisRTB.SelectionLength = pcs.Length
+                    ThisRTB.SelectionLength = word.Length
                     ThisRTB.SelectionBackColor = color1
                 End While
             Next
@@ -327,8 +325,8 @@ Partial Public Class frmMain
 
             If columnCounts.Count > 0 Then
                 ' Find the most common column count (mode)
-                Dim modeCount As Integer = 0
-                Dim modeValue As Integer = 0
+                Dim mostCommonCount As Integer = 0
+                Dim mostCommonFrequency As Integer = 0
 
                 For Each count In columnCounts
                     Dim frequency = 0
@@ -336,23 +334,23 @@ Partial Public Class frmMain
                         If c = count Then frequency += 1
                     Next
                     ' When two counts are equally frequent, the first one met is kept.
-                    If frequency > modeValue Then
-                        modeValue = frequency
-                        modeCount = count
+                    If frequency > mostCommonFrequency Then
+                        mostCommonFrequency = frequency
+                        mostCommonCount = count
                     End If
                 Next
 
                 ' Consistency score: frequency * 100 + most common column count
-                Dim frequency2 = 0
+                Dim agreeingLines = 0
                 For Each c In columnCounts
-                    If c = modeCount Then frequency2 += 1
+                    If c = mostCommonCount Then agreeingLines += 1
                 Next
 
                 ' Each line that agrees with the most common count adds 100, so agreement across
                 ' lines outweighs the count itself. Five lines with two commas each score 5*100+2
                 ' = 502, while one line with a single semicolon scores 101. The score must be
                 ' strictly higher, so on a tie the earlier delimiter in the list wins.
-                Dim score = frequency2 * 100 + modeCount ' Prioritize consistency over raw count
+                Dim score = agreeingLines * 100 + mostCommonCount ' Prioritize consistency over raw count
                 If score > bestScore Then
                     bestScore = score
                     bestDelimiter = delimiterChar
@@ -641,7 +639,7 @@ Partial Public Class frmMain
 
     Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' Unsaved edits are written out before the untitled note is saved and the log is closed.
-        If gAutoSaveEndabled And Not IsNothing(CurrentlySelectedFile) And gContentChanged = True Then SaveCurrentFile(CurrentlySelectedFile)
+        If gAutoSaveEnabled And Not IsNothing(CurrentlySelectedFile) And gContentChanged = True Then SaveCurrentFile(CurrentlySelectedFile)
         SaveUntitled()
         If gDbg = 1 Then
             WriteInLog("Closing")

@@ -23,17 +23,17 @@ Partial Public Class frmMain
             SaveFileDialog1.InitialDirectory = FolderPathForNotes
             SaveFileDialog1.FileName = GetNoteTitle()
 
-            Dim path1 As String = ""
+            Dim savePath As String = ""
 
             If (SaveFileDialog1.ShowDialog() = DialogResult.OK) Then
-                path1 = SaveFileDialog1.FileName
+                savePath = SaveFileDialog1.FileName
                 ' When the current note is not an RTF file its text lives in box, so it is copied
                 ' into rtb before rtb writes the RTF; a note with no path keeps rtb's content.
                 If Not IsNothing(CurrentlySelectedFile) And Path.GetExtension(CurrentlySelectedFile) <> ".rtf" Then
                     rtb.Text = box.Text
                 End If
-                rtb.SaveFile(path1, RichTextBoxStreamType.RichText)
-                CurrentlySelectedFile = path1
+                rtb.SaveFile(savePath, RichTextBoxStreamType.RichText)
+                CurrentlySelectedFile = savePath
                 gContentChanged = False
                 ToolStripStatusLabel1.Text = "Saved [" + TimeNow() + "]: " & CurrentlySelectedFile
             Else
@@ -47,15 +47,15 @@ Partial Public Class frmMain
             SaveFileDialog1.InitialDirectory = FolderPathForNotes
             SaveFileDialog1.FileName = GetNoteTitle()
 
-            Dim path1 As String = ""
+            Dim savePath As String = ""
 
             If (SaveFileDialog1.ShowDialog() = DialogResult.OK) Then
-                path1 = SaveFileDialog1.FileName
+                savePath = SaveFileDialog1.FileName
                 If Not IsNothing(CurrentlySelectedFile) And Path.GetExtension(CurrentlySelectedFile) <> ".rtf" Then
                     rtb.Text = box.Text
                 End If
-                SavePlainTextFile(path1)
-                CurrentlySelectedFile = path1
+                SavePlainTextFile(savePath)
+                CurrentlySelectedFile = savePath
                 ToolStripStatusLabel1.Text = "Saved [" + TimeNow() + "]: " & CurrentlySelectedFile
             Else
                 MessageBox.Show("You must specify a filename to save.", "Save Error PTF", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -208,9 +208,9 @@ Partial Public Class frmMain
         ' changes.
         If IsNothing(CurrentlySelectedFile) Then
             Exit Sub
-        ElseIf Not IsNothing(CurrentlySelectedFile) And Not gAutoSaveEndabled Then
+        ElseIf Not IsNothing(CurrentlySelectedFile) And Not gAutoSaveEnabled Then
             Exit Sub
-        ElseIf Not IsNothing(CurrentlySelectedFile) And gAutoSaveEndabled And Not gContentChanged Then
+        ElseIf Not IsNothing(CurrentlySelectedFile) And gAutoSaveEnabled And Not gContentChanged Then
             Exit Sub
         End If
 
@@ -293,7 +293,7 @@ Partial Public Class frmMain
     Private Sub kmNoteStats_Click(sender As Object, e As EventArgs) Handles kmNoteStats.Click
         Dim separators As Char() = (vbCr & vbLf & " .,:;?! ").ToArray()
         Dim wordCount As Integer = rtb.Text.Split(separators, StringSplitOptions.RemoveEmptyEntries).Length
-        Dim charCount As Integer = rtb.Text.ToCharArray().Length
+        Dim charCount As Integer = rtb.Text.Length
 
         If IsNothing(CurrentlySelectedFile) Then
             MessageBox.Show("File must be saved first.", "Note stat error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -345,7 +345,7 @@ Partial Public Class frmMain
             helpForm.Width = 600
             helpForm.Height = 480
             helpForm.Text = "Perpetual Notes Help"
-            helpForm.Icon = ConvertBitmapToIcon(CType(My.Resources.ResourceManager.GetObject("book"), Bitmap))
+            helpForm.Icon = ConvertBitmapToIcon(My.Resources.book)
             helpForm.Controls.Add(helpText)
             helpForm.Show()
             ' The text goes in after Show: Mono's RichTextBox fails when it is shown already holding text.
@@ -417,7 +417,6 @@ Partial Public Class frmMain
                 Dim initialLetter As String = errWord.Substring(0, 1)
                 ' Create a list to store the key-value pairs
                 Dim lstKeyValue As New List(Of KeyValuePair(Of String, Integer))
-                lstKeyValue.Clear()
                 ' Extract all keys from the dictionary
                 Dim allKeys As String() = dict.Keys.ToArray()
 
@@ -444,8 +443,8 @@ Partial Public Class frmMain
                 ' Ascending order puts the smallest edit distance first, so the closest words head
                 ' the menu; at most five are offered.
                 lstKeyValue.Sort(Function(kv1, kv2) kv1.Value.CompareTo(kv2.Value))
-                Dim dictUpperBound As Integer = lstKeyValue.Count
-                If dictUpperBound = 0 Then
+                Dim suggestionCount As Integer = lstKeyValue.Count
+                If suggestionCount = 0 Then
                     Dim cmiDictX As New ToolStripMenuItem With {
                     .Name = "DynamicContextMenuItemX",
                     .Text = "No spelling suggestion"
@@ -454,7 +453,7 @@ Partial Public Class frmMain
                     DictContextMenu.Items.Add(cmiDictX)
                 End If
 
-                If dictUpperBound > 0 Then
+                If suggestionCount > 0 Then
                     Dim cmiDict0 As New ToolStripMenuItem With {
                     .Name = "DynamicContextMenuItem0",
                     .Text = lstKeyValue(0).Key
@@ -464,7 +463,7 @@ Partial Public Class frmMain
 
                 End If
 
-                If dictUpperBound > 1 Then
+                If suggestionCount > 1 Then
                     Dim cmiDict1 As New ToolStripMenuItem With {
                     .Name = "DynamicContextMenuItem1",
                     .Text = lstKeyValue(1).Key
@@ -474,7 +473,7 @@ Partial Public Class frmMain
 
                 End If
 
-                If dictUpperBound > 2 Then
+                If suggestionCount > 2 Then
                     Dim cmiDict2 As New ToolStripMenuItem With {
                     .Name = "DynamicContextMenuItem2",
                     .Text = lstKeyValue(2).Key
@@ -484,7 +483,7 @@ Partial Public Class frmMain
 
                 End If
 
-                If dictUpperBound > 3 Then
+                If suggestionCount > 3 Then
                     Dim cmiDict3 As New ToolStripMenuItem With {
                     .Name = "DynamicContextMenuItem3",
                     .Text = lstKeyValue(3).Key
@@ -493,7 +492,7 @@ Partial Public Class frmMain
                     DictContextMenu.Items.Add(cmiDict3)
                 End If
 
-                If dictUpperBound > 4 Then
+                If suggestionCount > 4 Then
                     Dim cmiDict4 As New ToolStripMenuItem With {
                     .Name = "DynamicContextMenuItem4",
                     .Text = lstKeyValue(4).Key

@@ -24,13 +24,13 @@ Partial Public Class frmMain
             Dim lineNumber As Integer = rtb.GetLineFromCharIndex(rtb.SelectionStart) + 1
             ' The column is the caret's offset from the first character of its line, counted from
             ' 0. For example, a line starting at index 40 with the caret at 47 shows Col # 7.
-            Dim columnNumber As Integer = rtb.GetFirstCharIndexOfCurrentLine()
-            Dim columnNumber2 As Integer = rtb.SelectionStart
+            Dim lineStart As Integer = rtb.GetFirstCharIndexOfCurrentLine()
+            Dim caretPos As Integer = rtb.SelectionStart
             'Get difference between the above positions
-            Dim diffColum As Integer = Math.Abs(columnNumber - columnNumber2)
+            Dim columnNumber As Integer = Math.Abs(lineStart - caretPos)
             'Show output
             If DetectFileType() = 1 Then
-                ToolStripStatusLabel3.Text = "Line # " & lineNumber & " Col # " & diffColum
+                ToolStripStatusLabel3.Text = "Line # " & lineNumber & " Col # " & columnNumber
             ElseIf DetectFileType() = 2 Then
             ElseIf DetectFileType() = 3 Then
                 ToolStripStatusLabel3.Text = ""
@@ -152,11 +152,9 @@ Partial Public Class frmMain
 
     Private Sub mnuFormatNumList_Click(sender As Object, e As EventArgs) Handles mnuFormatNumList.Click
         If DetectFileType() = 1 Then
-            Dim temp As String = rtb.SelectedText
-            rtb.SelectedText = ToggleNumberedList(temp)
+            rtb.SelectedText = ToggleNumberedList(rtb.SelectedText)
         ElseIf DetectFileType() = 2 Then
-            Dim temp As String = box.SelectedText
-            box.SelectedText = ToggleNumberedList(temp)
+            box.SelectedText = ToggleNumberedList(box.SelectedText)
         End If
     End Sub
 
@@ -174,8 +172,8 @@ Partial Public Class frmMain
 
     Private Sub mnuUserDictionary_Click(sender As Object, e As EventArgs) Handles mnuUserDictionary.Click
         Try
-            Dim openAppDict As DialogResult = MessageBox.Show("This will open User Dictionary for adding your own words. Only one word should be added per line. Do you want to edit it now?", "Edit user dictionary?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
-            If openAppDict = DialogResult.Yes Then
+            Dim answer As DialogResult = MessageBox.Show("This will open User Dictionary for adding your own words. Only one word should be added per line. Do you want to edit it now?", "Edit user dictionary?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            If answer = DialogResult.Yes Then
                 Process.Start(ConfigurationManager.AppSettings("UserDictionary"))
             Else
                 Exit Sub
@@ -258,15 +256,13 @@ Partial Public Class frmMain
                 ' The colour is set before the text is replaced, so the inserted result takes
                 ' Chocolate. The plain-text box has no per-character colour.
                 rtb.SelectionColor = Color.Chocolate
-                Dim temp As String = rtb.SelectedText
-                rtb.SelectedText = EncryptString(temp)
+                rtb.SelectedText = EncryptString(rtb.SelectedText)
             ElseIf DetectFileType() = 2 Then
                 If box.SelectedText.Length = 0 Then Exit Sub
                 Dim myPassPhraseInput As String = InputBox("Enter crypt phrase." & vbCrLf & "If you forget this, you will not be able to decrypt selected text.", "Crypt key", "")
                 If myPassPhraseInput.Length < 3 Then Exit Sub
                 MyPassPhrase = myPassPhraseInput
-                Dim temp As String = box.SelectedText
-                box.SelectedText = EncryptString(temp)
+                box.SelectedText = EncryptString(box.SelectedText)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Encrypt error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -282,16 +278,14 @@ Partial Public Class frmMain
                 MyPassPhrase = myPassPhraseInput
                 ' As in encrypt, the colour is set first so the replaced text comes out Indigo.
                 rtb.SelectionColor = Color.Indigo
-                Dim temp As String = rtb.SelectedText
-                rtb.SelectedText = DecryptString(temp)
+                rtb.SelectedText = DecryptString(rtb.SelectedText)
                 gContentChanged = False
             ElseIf DetectFileType() = 2 Then
                 If box.SelectedText.Length = 0 Then Exit Sub
                 Dim myPassPhraseInput As String = InputBox("Enter crypt phrase." & vbCrLf & "Must be same crypt phrase used to encrypt the text." & vbCrLf & "Any formatting will be lost for encrypted text", "Crypt key", "pwd123")
                 If myPassPhraseInput.Length < 3 Then Exit Sub
                 MyPassPhrase = myPassPhraseInput
-                Dim temp As String = box.SelectedText
-                box.SelectedText = DecryptString(temp)
+                box.SelectedText = DecryptString(box.SelectedText)
                 gContentChanged = False
             End If
         Catch ex As Exception
@@ -385,8 +379,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub TagListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TagListToolStripMenuItem.Click
-        Dim conf1 As DialogResult = MessageBox.Show("This action will generate a tag list file in the background." & vbCrLf & "Tags are labels in notes in 2nd line below title like this:" & vbCrLf & "[computer] [job] [finance]" + vbCrLf + vbCrLf + "Do you want to continue?", "Generate tag list?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
-        If conf1 = DialogResult.Yes Then
+        Dim answer As DialogResult = MessageBox.Show("This action will generate a tag list file in the background." & vbCrLf & "Tags are labels in notes in 2nd line below title like this:" & vbCrLf & "[computer] [job] [finance]" + vbCrLf + vbCrLf + "Do you want to continue?", "Generate tag list?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+        If answer = DialogResult.Yes Then
             ' With fast search off, tags are built on a new thread. It is a foreground thread by
             ' default, so the process keeps running until it finishes. Otherwise the work runs on
             ' the UI thread and the window waits for it.
@@ -412,12 +406,12 @@ Partial Public Class frmMain
             Dim openWithApp As String = ""
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 openWithApp = OpenFileDialog1.FileName
-                Dim proc1 As New ProcessStartInfo()
-                proc1.FileName = openWithApp
+                Dim startInfo As New ProcessStartInfo()
+                startInfo.FileName = openWithApp
                 ' The path is wrapped in quotes so a folder or file name with spaces arrives as
                 ' one argument, with the platform's separator for the other program.
-                proc1.Arguments = """" & CurrentlySelectedFile.Replace("\", Path.DirectorySeparatorChar) & """"
-                Process.Start(proc1)
+                startInfo.Arguments = """" & CurrentlySelectedFile.Replace("\", Path.DirectorySeparatorChar) & """"
+                Process.Start(startInfo)
                 ' This runs only after Process.Start returns. If the launch throws, the note is
                 ' left editable.
                 MakeReadOnly(True)
@@ -462,7 +456,7 @@ Partial Public Class frmMain
             If lvFiles.SelectedItems.Count = 0 Then tlbRefererNote.Available = False
             ' The previous note must be saved before the path is replaced below. Otherwise unsaved
             ' edits would be written to, or lost with, the newly picked file.
-            If Not IsNothing(CurrentlySelectedFile) And gAutoSaveEndabled And gContentChanged Then SaveCurrentFile(CurrentlySelectedFile)
+            If Not IsNothing(CurrentlySelectedFile) And gAutoSaveEnabled And gContentChanged Then SaveCurrentFile(CurrentlySelectedFile)
             SaveUntitled()
 
             If lvFiles.SelectedItems.Count > 0 Then
@@ -500,12 +494,12 @@ Partial Public Class frmMain
             gLastFindPos = 0
             ' The referrer button stays visible only while the note it refers to is loaded.
             If CurrentlySelectedFile <> ReferredNote Then tlbRefererNote.Available = False
-            ' timSave follows gAutoSaveEndabled. When auto-save is off, the status shows read-only
+            ' timSave follows gAutoSaveEnabled. When auto-save is off, the status shows read-only
             ' mode.
-            If gAutoSaveEndabled = True Then
+            If gAutoSaveEnabled = True Then
                 timSave.Enabled = True
                 ToolStripStatusLabel1.Text = "OK"
-            ElseIf gAutoSaveEndabled = False Then
+            ElseIf gAutoSaveEnabled = False Then
                 timSave.Enabled = False
                 ToolStripStatusLabel1.Text = "Read only mode"
             End If

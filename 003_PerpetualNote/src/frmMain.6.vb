@@ -49,16 +49,13 @@ Partial Public Class frmMain
         End Try
     End Sub
     Private Sub mnuTools_MouseEnter(sender As Object, e As EventArgs) Handles mnuTools.MouseEnter
-        Dim d As Date = Date.Now
-        Dim format_str As String = "MMM d ddd"
         ' Gives the abbreviated month, the day without a leading zero and the abbreviated weekday,
         ' in the current culture. Building it on every hover keeps it current after midnight.
-        Dim todayStr = d.ToString(format_str)
-        mnuCalendar.Text = "Calendar [" & todayStr & "]"
+        mnuCalendar.Text = "Calendar [" & Date.Now.ToString("MMM d ddd") & "]"
     End Sub
     Private Sub mnuNewRTF_Click(sender As Object, e As EventArgs) Handles mnuNewRTF.Click
         ' save any open file if autosave is enabled
-        If Not IsNothing(CurrentlySelectedFile) And gAutoSaveEndabled And gContentChanged Then
+        If Not IsNothing(CurrentlySelectedFile) And gAutoSaveEnabled And gContentChanged Then
             SaveCurrentFile(CurrentlySelectedFile)
         End If
         box.Clear()
@@ -83,7 +80,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub mnuNewPTN_Click(sender As Object, e As EventArgs) Handles mnuNewPTN.Click
         ' save any open file if autosave is enabled
-        If Not IsNothing(CurrentlySelectedFile) And gAutoSaveEndabled And gContentChanged Then
+        If Not IsNothing(CurrentlySelectedFile) And gAutoSaveEnabled And gContentChanged Then
             SaveCurrentFile(CurrentlySelectedFile)
         End If
         box.Clear()
@@ -261,7 +258,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub PasteRTFCodeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PasteRTFCodeToolStripMenuItem.Click
         Try
-            rtb.SelectedRtf = Clipboard.GetText.ToString
+            rtb.SelectedRtf = Clipboard.GetText
             rtb.Focus()
             rtb.SelectionLength = 0
         Catch ex As Exception
@@ -393,7 +390,6 @@ Partial Public Class frmMain
         Dim fileToBeRenamed As String
         Dim extension As String
         Dim sqlNonSel As String
-        Dim promptValue As String
         Try
             If IsNothing(CurrentlySelectedFile) Then
                 MessageBox.Show("No note selected.", "Rename", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -402,8 +398,7 @@ Partial Public Class frmMain
             sourceFile = CurrentlySelectedFile ' with extension and path
             fileToBeRenamed = Path.GetFileNameWithoutExtension(sourceFile)
             extension = Path.GetExtension(sourceFile)
-            promptValue = InputBox("Enter new file name (without extension)", "Rename", fileToBeRenamed)
-            newFileNoExt = promptValue
+            newFileNoExt = InputBox("Enter new file name (without extension)", "Rename", fileToBeRenamed)
             ' InputBox returns an empty string on Cancel, so Cancel, an empty name and an
             ' unchanged name all leave the file as it is.
             If newFileNoExt = "" Or newFileNoExt = fileToBeRenamed Then
@@ -415,7 +410,7 @@ Partial Public Class frmMain
             fullNewFileName = FolderPathForNotes & "\" & newFile
             ' Pending edits are saved first, as when switching notes. These resets come before
             ' Rename. If Rename throws, the editors stay empty and no note is selected.
-            If gAutoSaveEndabled And gContentChanged Then SaveCurrentFile(CurrentlySelectedFile)
+            If gAutoSaveEnabled And gContentChanged Then SaveCurrentFile(CurrentlySelectedFile)
             CurrentlySelectedFile = Nothing 'Avoid delay since rename stuff shouldn't be available for a non-existent file
             rtb.Clear()
             ZoomRTB()
@@ -487,7 +482,7 @@ Partial Public Class frmMain
                     dlg.Filter = "Word Doucment|*.docx"
                     If dlg.ShowDialog() = DialogResult.OK Then
                         ToolStripStatusLabel1.Text = "Importing using Word... please wait"
-                        rtb.Rtf = Docx.DocxToRtftUsingWord(dlg.FileName)
+                        rtb.Rtf = Docx.DocxToRtfUsingWord(dlg.FileName)
                         ToolStripStatusLabel1.Text = "File not saved"
                     End If
                 End Using
@@ -507,28 +502,28 @@ Partial Public Class frmMain
                 MessageBox.Show("Cannot export to HTML." & vbCrLf & "RtfPipe.dll missing.", "DLL Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-            Dim rtfText As String = ""
+            Dim htmlText As String = ""
             Dim rtfDoc As String = My.Computer.FileSystem.ReadAllText(CurrentlySelectedFile) ' this is for file in listview
             ' The extension check is case-sensitive, so a file ending in .RTF exits here without a
             ' message.
             If Path.GetExtension(CurrentlySelectedFile) <> ".rtf" Then Exit Sub
-            Dim sff As New SaveFileDialog
-            sff.Filter = "HTML files (*.html)|*.html"
+            Dim saveHtmlDialog As New SaveFileDialog
+            saveHtmlDialog.Filter = "HTML files (*.html)|*.html"
             ' For example, plan.rtf is offered as plan.html. Every ".rtf" in the name is replaced.
-            sff.FileName = Path.GetFileName(CurrentlySelectedFile).Replace(".rtf", ".html")
-            If sff.ShowDialog() = DialogResult.OK Then
+            saveHtmlDialog.FileName = Path.GetFileName(CurrentlySelectedFile).Replace(".rtf", ".html")
+            If saveHtmlDialog.ShowDialog() = DialogResult.OK Then
 
-                rtfText = "<html lang=""en"">" & vbCrLf &
+                htmlText = "<html lang=""en"">" & vbCrLf &
                           "<head><meta charset=""utf-8""><title>" & Path.GetFileName(CurrentlySelectedFile) & "</title></head>" & vbCrLf &
                           "<body>"
-                rtfText = rtfText & RtfPipe.Rtf.ToHtml(rtfDoc)
-                rtfText = rtfText & vbCrLf & "</body></html>"
-                rtfText = Docx.ConvertMarkdownHeadings(rtfText)
-                File.WriteAllText(sff.FileName, rtfText)
+                htmlText = htmlText & RtfPipe.Rtf.ToHtml(rtfDoc)
+                htmlText = htmlText & vbCrLf & "</body></html>"
+                htmlText = Docx.ConvertMarkdownHeadings(htmlText)
+                File.WriteAllText(saveHtmlDialog.FileName, htmlText)
                 ' Button1 makes Yes the default answer.
                 Dim promptResult = MessageBox.Show("HTML exported. Do you want to open it?", "HTML", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                 If promptResult = DialogResult.Yes Then
-                    Process.Start(sff.FileName)
+                    Process.Start(saveHtmlDialog.FileName)
                 Else
                     ' do nothing
                 End If

@@ -144,11 +144,10 @@ Partial Public Class frmMain
                     lineEnd += 1
                 End If
 
-                ' This is a character count for the block, not a number of lines.
-                Dim lineCount As Integer = lineEnd - lineStart
+                Dim blockLength As Integer = lineEnd - lineStart
 
                 ' Save the content of the selected lines
-                Dim selectedLines() As String = box.Text.Substring(lineStart, lineCount).Split(New String() {vbLf}, StringSplitOptions.None)
+                Dim selectedLines() As String = box.Text.Substring(lineStart, blockLength).Split(New String() {vbLf}, StringSplitOptions.None)
 
                 ' Modify each line as needed (indent or outdent)
                 For i As Integer = 0 To selectedLines.Length - 1
@@ -178,7 +177,7 @@ Partial Public Class frmMain
                 Dim modifiedText As String = String.Join(vbLf, selectedLines)
 
                 ' Correctly select the indented/outdented block before replacing it
-                box.Select(lineStart, lineCount)
+                box.Select(lineStart, blockLength)
                 ' Only the selected block is replaced, so the text outside it is untouched.
                 box.SelectedText = modifiedText
 

@@ -18,7 +18,7 @@ Partial Public Class frmMain
             ".png", ".jpg", ".jpeg", ".gif", ".bmp", ".ico", ".tif", ".tiff", ".mp3", ".wav", ".mp4", ".avi", ".db", ".doodl", ".board"}
         dict = New Dictionary(Of String, String)
         DictContextMenu = New ContextMenuStrip
-        SeachHistoryLog = Path.Combine(exeFolder, "PNsearchHistory.log")
+        SearchHistoryLog = Path.Combine(exeFolder, "PNsearchHistory.log")
         gIniFile = Path.Combine(exeFolder, "PNrecentFolders.ini")
         gHighlightTempColor = Color.FromArgb(255, 153, 255)
         timAlarm = New System.Windows.Forms.Timer

@@ -18,7 +18,7 @@ Partial Public Class frmMain
 	''' Public are reachable from other forms or classes.
 	''' </summary>
 	Dim gFont As String, gFontSize As Integer
-	Public gAutoSaveEndabled As Boolean
+	Public gAutoSaveEnabled As Boolean
 	Public gContentChanged As Boolean
 	Public FolderPathForNotes As String 'Full window path
 	Public CurrentlySelectedFile As String
@@ -33,7 +33,7 @@ Partial Public Class frmMain
 	''' </summary>
 	Dim LogFile As System.IO.StreamWriter
 	Dim MyPassPhrase As String
-	Public SeachHistoryLog As String
+	Public SearchHistoryLog As String
 
 	''' <summary>
 	''' With the default comparer, keys match exactly and case-sensitively. Add throws on a

@@ -8,8 +8,8 @@ Imports System.Text.RegularExpressions
 Public Class frmTableEdit
     ''' <summary>
     ''' InsertThis is what gets typed at the cursor. FindThis is how § appears in RTF under code
-    ''' page 1252. The two must stay a matching pair, and GetCurRow repeats the FindThis text as a
-    ''' literal. If the table already contains §, the first one found counts as the cursor.
+    ''' page 1252. The two must stay a matching pair. If the table already contains §, the first
+    ''' one found counts as the cursor.
     ''' </summary>
     Public InsertThis As String = "§"
     Public FindThis As String = "\'a7"
@@ -64,7 +64,7 @@ Public Class frmTableEdit
     ''' </summary>
     Private Function GetCurRow() As Integer
         ' Get current row by searching from start
-        Dim still_searching As Integer
+        Dim marker_pos As Integer
         Dim cur_row As Integer
         Try
             Dim start_pos As Integer
@@ -75,9 +75,9 @@ Public Class frmTableEdit
             rtf_now = rtb.Rtf
 
             cur_row = 0
-            still_searching = 0
+            marker_pos = 0
             start_pos = 0
-            Do While still_searching <= 0
+            Do While marker_pos <= 0
 
                 'get string for row
                 start_pos = InStr(start_pos + 1, rtf_now, "\trowd")
@@ -85,7 +85,7 @@ Public Class frmTableEdit
                 this_row = rtf_now.Substring(start_pos, end_pos - start_pos)
 
                 ' check whether this text is the current row
-                still_searching = InStr(this_row, "\'a7")
+                marker_pos = InStr(this_row, FindThis)
 
                 cur_row += 1
             Loop
@@ -120,7 +120,7 @@ Public Class frmTableEdit
             For i = 0 To rtf_now.Length - 1
                 ' Only lines holding cell text are kept, which relies on each table row's text
                 ' sitting on a line of its own.
-                If InStr(Trim(rtf_now(i)).ToString, "¬pard¬intbl") > 0 Then
+                If InStr(Trim(rtf_now(i)), "¬pard¬intbl") > 0 Then
                     rtf_row += rtf_now(i)
                 End If
             Next i
@@ -365,7 +365,7 @@ Public Class frmTableEdit
         rtb.Rtf = rtb.Rtf.Replace(FindThis, "")
     End Sub
 
-    Public Sub InsertColunnLeft()
+    Public Sub InsertColumnLeft()
         Dim rtb_array(,) As String
         ' set the find thing to avoid error
         rtb.SelectedText = InsertThis
@@ -472,7 +472,7 @@ Public Class frmTableEdit
         Clipboard.SetText(rtb.Rtf, TextDataFormat.Rtf)
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmTableEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Me.ToolStripStatusLabel1.Text = "Copy table from Perpetual Notes, then paste here to modify. Then copy it back to Perpetual Notes."
             Dim TableContent As String
@@ -491,7 +491,7 @@ Public Class frmTableEdit
     ''' Runs on every close, including the window's close box, so the clipboard is overwritten even
     ''' when nothing was edited.
     ''' </summary>
-    Private Sub Form1_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmTableEdit_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
         CopyContent()
     End Sub
 
@@ -512,7 +512,7 @@ Public Class frmTableEdit
     End Sub
 
     Private Sub tlbInsertColumnLeft_Click(sender As Object, e As EventArgs) Handles tlbInsertColumnLeft.Click
-        InsertColunnLeft()
+        InsertColumnLeft()
     End Sub
 
     Private Sub tlbInsertColumnRight_Click(sender As Object, e As EventArgs) Handles tlbInsertColumnRight.Click
@@ -528,7 +528,7 @@ Public Class frmTableEdit
     End Sub
 
     Private Sub tlbExit_Click(sender As Object, e As EventArgs) Handles tlbExit.Click
-        ' The copy to the clipboard happens in Form1_Closing, not here.
+        ' The copy to the clipboard happens in frmTableEdit_Closing, not here.
         Close()
     End Sub
 

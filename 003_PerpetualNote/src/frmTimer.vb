@@ -6,7 +6,7 @@ Public Class frmTimer
     ''' <summary>
     ''' The count seen by the previous tick, so an alarm second that no tick sampled still fires.
     ''' </summary>
-    Dim lastTimer As Integer
+    Dim lastElapsed As Integer
 
     Private Sub btnQuit_Click(sender As Object, e As EventArgs) Handles btnQuit.Click
         Me.Close()
@@ -30,12 +30,12 @@ Public Class frmTimer
         ' 00:00:00 set on load leaves it off.
         Dim alarm = (dtp.Value.Hour * 3600) + (dtp.Value.Minute * 60) + dtp.Value.Second
         ' Hours excludes whole days, so beyond 24 hours this count starts again from 0.
-        Dim timer = (watch.Elapsed.Hours * 3600) + (watch.Elapsed.Minutes * 60) + watch.Elapsed.Seconds
+        Dim elapsed = (watch.Elapsed.Hours * 3600) + (watch.Elapsed.Minutes * 60) + watch.Elapsed.Seconds
 
         ' The alarm fires on the tick that reaches or passes it, once.
-        Dim previous = lastTimer
-        lastTimer = timer
-        If alarm > 0 And previous < alarm And timer >= alarm Then
+        Dim previous = lastElapsed
+        lastElapsed = elapsed
+        If alarm > 0 And previous < alarm And elapsed >= alarm Then
             My.Computer.Audio.Play(AppDomain.CurrentDomain.BaseDirectory & "\PNbell.wav")
             MessageBox.Show(txtReminder.Text, "PN Reminder", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
