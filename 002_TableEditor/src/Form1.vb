@@ -10,7 +10,7 @@ Public Class Form1
     Public FindThis As String = "\'a7"
 
     Private Function GetCurCol() As Integer
-        Dim s As String
+        Dim rowText As String
 
         Try
             Dim str As String
@@ -25,15 +25,15 @@ Public Class Form1
             ' third cell has two before it, giving 3.
             rowStart = InStrRev(str, TableParagraph, markerPos)
             rowEnd = InStr(markerPos, str, "\row")
-            s = str.Substring(rowStart, rowEnd - rowStart)
+            rowText = str.Substring(rowStart, rowEnd - rowStart)
 
-            markerPos = InStr(s, FindThis)
+            markerPos = InStr(rowText, FindThis)
             Dim cellPos As Integer
             cellPos = 1
             CurCol = 0
             Do While cellPos <> 0
                 ' InStr returns 0 once no further \cell is found, which ends the loop.
-                cellPos = InStr(cellPos + 1, s, "\cell")
+                cellPos = InStr(cellPos + 1, rowText, "\cell")
                 If cellPos < markerPos And cellPos <> 0 Then CurCol += 1
             Loop
             ' The result is 1-based. On an exception the message is shown and 0 is returned.
@@ -46,19 +46,19 @@ Public Class Form1
     Private Function GetCurRow() As Integer
         Try
             Dim str As String
-            Dim pos As Integer
+            Dim markerPos As Integer
 
             str = rtb.Rtf
             GetCurRow = 0
-            pos = 0
-            Dim s, rowend As Integer
-            s = 0
+            markerPos = 0
+            Dim rowStart, rowEnd As Integer
+            rowStart = 0
             ' The result counts \trowd row blocks up to and including the one containing the
             ' marker, so it is 1-based. On an exception the message is shown and 0 is returned.
-            Do Until pos > 0
-                s = InStr(s + 1, str, "\trowd")
-                rowend = InStr(s, str, "\row")
-                pos = InStr(str.Substring(s, rowend - s), FindThis)
+            Do Until markerPos > 0
+                rowStart = InStr(rowStart + 1, str, "\trowd")
+                rowEnd = InStr(rowStart, str, "\row")
+                markerPos = InStr(str.Substring(rowStart, rowEnd - rowStart), FindThis)
                 GetCurRow += 1
             Loop
         Catch ex As Exception
@@ -125,21 +125,21 @@ Public Class Form1
             Dim Cols As Integer = TableData.GetLength(1) - 1
             Dim RtfTableStr As New Text.StringBuilder
             RtfTableStr.Append("{\rtf1\ansi\ansicpg1252\deff0\nouicompat\deflang1033{\fonttbl{\f0\fnil\fcharset0 Calibri;}{\f1\fswiss\fprq2\fcharset0 Calibri;}} {\colortbl ;\red255\green255\blue255;\red0\green128\blue128;\red0\green0\blue255;\red255\green0\blue0;} {\*\generator Riched20 10.0.19041}{\*\mmathPr\mdispDef1\mwrapIndent1440 }\viewkind4\uc1")
-            For rowCount = 1 To Rows
+            For rowNumber = 1 To Rows
                 RtfTableStr.Append("\trowd\trgaph108\trleft-108\trbrdrl\brdrs\brdrw10 " &
                             "\trbrdrt\brdrs\brdrw10 \trbrdrr\brdrs\brdrw10 \trbrdrb\brdrs\brdrw10 " &
                             "\trpaddl108\trpaddr108\trpaddfl3\trpaddfr3")
-                For colCount = 1 To Cols
+                For colNumber = 1 To Cols
                     RtfTableStr.Append("\clbrdrl\brdrw10\brdrs\clbrdrt\brdrw10\brdrs\clbrdrr\brdrw10\brdrs\clbrdrb\brdrw10\brdrs" &
-                                "\cellx" & CInt(Me.Width / 2 / Cols * 20 * colCount))
+                                "\cellx" & CInt(Me.Width / 2 / Cols * 20 * colNumber))
                 Next
                 RtfTableStr.Append("\pard\intbl\brdrl\brdrs\brdrw10 " &
                              "\brdrt\brdrs\brdrw10 \brdrr\brdrs\brdrw10 \brdrb\brdrs\brdrw10 " &
                              "\sl276\slmult1")
-                For colCount = 1 To Cols
+                For colNumber = 1 To Cols
                     ' Cell text is inserted as raw RTF, so it must already be in RTF form, as
                     ' RtfTableToArray returns it.
-                    RtfTableStr.Append(TableData(rowCount - 1, colCount - 1) & "\cell")
+                    RtfTableStr.Append(TableData(rowNumber - 1, colNumber - 1) & "\cell")
                 Next
                 RtfTableStr.Append("\row ")
             Next
