@@ -1,4 +1,4 @@
-Partial Public Class ClosedSketch
+Public Class ClosedSketch
     Inherits DoodleShape
 
     Public Property Points As New List(Of PointF)

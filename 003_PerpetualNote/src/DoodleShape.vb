@@ -5,11 +5,11 @@ Public MustInherit Class DoodleShape
     Public MustOverride Function HitTest(ByVal pt As Point) As Boolean
     Public MustOverride Sub MoveBy(ByVal dx As Integer, ByVal dy As Integer)
     Public MustOverride Function Bounds() As RectangleF
-    Public Overloads Property Pen As Pen
+    Public Property Pen As Pen
     ''' <summary>
     ''' Nothing means outline only; filling shapes check for it before drawing.
     ''' </summary>
-    Public Overloads Property FillBrush As Brush = Nothing
+    Public Property FillBrush As Brush = Nothing
     ''' <summary>
     ''' Shapes that do not override Rotate, FlipHorizontal or FlipVertical ignore those commands
     ''' without any error.

@@ -1,6 +1,6 @@
 Public Class EllipseShape
     Inherits DoodleShape
-    Public Overloads Property Rect As Rectangle
+    Public Property Rect As Rectangle
 
     Public Overrides Sub Draw(ByVal g As Graphics)
         If Not FillBrush Is Nothing Then

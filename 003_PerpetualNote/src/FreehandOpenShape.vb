@@ -1,4 +1,4 @@
-Partial Public Class FreehandOpenShape
+Public Class FreehandOpenShape
     Inherits DoodleShape
 
     Public Property Points As New List(Of PointF)

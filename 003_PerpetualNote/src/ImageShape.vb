@@ -1,7 +1,7 @@
 Public Class ImageShape
     Inherits DoodleShape
-    Public Overloads Property Img As Image
-    Public Overloads Property Rect As Rectangle
+    Public Property Img As Image
+    Public Property Rect As Rectangle
 
     Public Overrides Sub Draw(ByVal g As Graphics)
         ' Img is stretched or shrunk to fill Rect, so Rect sets the drawn size. Img must be set

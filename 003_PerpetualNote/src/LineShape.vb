@@ -1,8 +1,8 @@
 Public Class LineShape
     Inherits DoodleShape
-    Public Overloads Property StartPoint As PointF
-    Public Overloads Property EndPoint As PointF
-    Public Overloads Property Angle As Single = 0
+    Public Property StartPoint As PointF
+    Public Property EndPoint As PointF
+    Public Property Angle As Single = 0
 
     Public Overrides Sub Draw(ByVal g As Graphics)
         g.DrawLine(Pen, StartPoint, EndPoint)

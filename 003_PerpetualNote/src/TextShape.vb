@@ -1,9 +1,9 @@
 Public Class TextShape
     Inherits DoodleShape
-    Public Overloads Property Location As PointF
-    Public Overloads Property Text As String
-    Public Overloads Property Color As Color
-    Public Overloads Property Angle As Single = 0
+    Public Property Location As PointF
+    Public Property Text As String
+    Public Property Color As Color
+    Public Property Angle As Single = 0
 
     Public Overrides Sub Draw(ByVal g As Graphics)
         Using brush As New SolidBrush(Color)
