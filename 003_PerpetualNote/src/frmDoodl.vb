@@ -23,7 +23,7 @@ Public Class frmDoodl
     Dim myAlpha As Integer = 180
     Dim myUserColor As Color = Color.Black
     Dim myPenWidth As Single = 5.0F
-    Dim CurrentPen As Pen = New Pen(Color.FromArgb(180, Color.Black), 5.0F)
+    Dim CurrentPen As Pen = New Pen(Color.FromArgb(myAlpha, myUserColor), myPenWidth)
 
     ' List to hold shapes drawn on the screen.
     Private Shapes As New List(Of DoodleShape)
