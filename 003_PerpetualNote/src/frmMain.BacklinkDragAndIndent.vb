@@ -1,6 +1,5 @@
 Imports System.Data.SQLite
 Imports System.IO.Compression
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports RtfPipe
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

@@ -2,10 +2,8 @@ Imports System.ComponentModel
 Imports System.Data.SQLite
 Imports System.IO
 Imports System.Runtime.InteropServices
-Imports System.Runtime.Remoting
 Imports System.Security.Cryptography
 Imports System.Text.RegularExpressions
-Imports System.Windows
 
 Partial Public Class frmMain
     Inherits Form

@@ -4,8 +4,6 @@ Imports System.IO
 Imports System.Drawing.Text
 Imports System.Drawing.Printing
 Imports System.Threading
-Imports System.Data.SqlClient
-Imports System.Web
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmMain
