@@ -341,16 +341,11 @@ Partial Public Class frmMain
                 Next
 
                 ' Consistency score: frequency * 100 + most common column count
-                Dim agreeingLines = 0
-                For Each c In columnCounts
-                    If c = mostCommonCount Then agreeingLines += 1
-                Next
-
                 ' Each line that agrees with the most common count adds 100, so agreement across
                 ' lines outweighs the count itself. Five lines with two commas each score 5*100+2
                 ' = 502, while one line with a single semicolon scores 101. The score must be
                 ' strictly higher, so on a tie the earlier delimiter in the list wins.
-                Dim score = agreeingLines * 100 + mostCommonCount ' Prioritize consistency over raw count
+                Dim score = mostCommonFrequency * 100 + mostCommonCount ' Prioritize consistency over raw count
                 If score > bestScore Then
                     bestScore = score
                     bestDelimiter = delimiterChar
